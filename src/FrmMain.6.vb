@@ -1,0 +1,359 @@
+Imports System.ComponentModel
+Imports System.Diagnostics
+Imports System.IO
+Imports madMeasureDynamicClipping.ChoosePaths
+
+Partial Public Class FrmMain
+    Inherits System.Windows.Forms.Form
+
+    'Wird vom Windows Form-Designer benötigt.
+
+    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles bRestoreOriginal.Click
+
+        ' The count starts fresh for every click; the summary at the end reports it.
+        intRestored = 0
+
+        Dim strOldfile As String
+        Dim strNewfile As String
+        Dim strName As String
+
+        Dim strMadMeasurePath As String = TbMadMeasure.Text
+        Dim strPath As String = tbFile.Text
+
+        ' The placeholder text doubles as the setting that measurements live beside the movie.
+        If strMadMeasurePath = "Same as movie file" Then
+            ' The folder part keeps its trailing backslash. A path without "\" gives an empty
+            ' folder.
+            strOldfile = Mid(strPath, 1, InStrRev(strPath, "\"))
+        Else
+            strOldfile = strMadMeasurePath & "\"
+        End If
+
+        ' This takes the text after the last dot: "D:\x\film.mkv" gives "mkv". A name with no dot
+        ' yields the whole path.
+        Dim strFiletyp As String = Mid(strPath, InStrRev(strPath, ".") + 1, Len(strPath) - InStrRev(strPath, "."))
+
+        If strFiletyp = "measurements" Then
+
+            strNewfile = Mid(strPath, InStrRev(strPath, "\") + 1, Len(strPath) - InStrRev(strPath, "\"))
+            ' The details log sits beside the selected file: "D:\x\film.mkv.measurements" gives
+            ' "D:\x\film.mkv_Details.txt".
+            Dim strDetailsName As String = Mid(strPath, 1, InStrRev(strPath, ".") - 1) & "_Details.txt"
+            strName = strOldfile & "Original\" & strNewfile
+
+            If File.Exists(strName) Then
+
+                ' File.Move throws if the destination exists, so any current measurements file is
+                ' removed first.
+                If File.Exists(strOldfile & strNewfile) Then
+                    File.Delete(strOldfile & strNewfile)
+                End If
+
+                If File.Exists(strDetailsName) Then
+                    Dim strMessage As String = My.Computer.FileSystem.ReadAllText(strDetailsName)
+                    Dim intIndex As Integer = strMessage.IndexOf("madMeasureHDR output")
+                    If intIndex >= 0 Then
+                        strMadMeasure = Mid(strMessage, intIndex + 1)
+                        ' IndexOf counts from the marker, so start covers the marker up to the end
+                        ' of the dash line that follows it. Everything after that line is dropped,
+                        ' and so is everything before the marker beyond the first intIndex
+                        ' characters. If no dashes are found, IndexOf gives -1 and start becomes
+                        ' 45.
+                        Dim start = strMadMeasure.IndexOf("----------------------------------------------") + 46
+                        ' intIndex is zero-based, so Mid(strMessage, 1, intIndex) is exactly the
+                        ' text before the marker. For example, a marker at index 120 keeps
+                        ' characters 1 to 120, then the marker header.
+                        strMadMeasure = Mid(strMessage, 1, intIndex) & Mid(strMadMeasure, 1, start)
+
+                        ' The file must be deleted first because the writer opens in append mode.
+                        ' Otherwise the trimmed text would be added after the old content.
+                        File.Delete(strDetailsName)
+                        Dim objReader2 As StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(strDetailsName, True)
+                        objReader2.WriteLine(strMadMeasure)
+                        objReader2.Close()
+                    Else
+                        File.Delete(strDetailsName)
+                    End If
+
+                End If
+
+                File.Move(strName, strPath)
+                ' Directory.Delete without recursion needs an empty folder. Both counts are
+                ' checked so that other backups in "Original" keep it alive.
+                If Directory.GetFiles(strOldfile & "Original").Length = 0 And Directory.GetDirectories(strOldfile & "Original").Length = 0 Then
+                    Directory.Delete(strOldfile & "Original")
+                End If
+
+                intRestored += 1
+
+            Else
+                MsgBox("No original measurements-file found.")
+            End If
+
+        ElseIf strFiletyp = "mkv" Or strFiletyp = "ts" Or strFiletyp = "mp4" Or strFiletyp = "webm" Then
+
+            ' "D:\x\film.mkv" gives "film.mkv.measurements", which is looked up in strOldfile
+            ' rather than beside the movie.
+            strNewfile = Mid(strPath, InStrRev(strPath, "\") + 1, Len(strPath) - InStrRev(strPath, "\")) & ".measurements"
+            ' Unlike the .measurements branch, the details log is taken from strOldfile, so a
+            ' separate measurement folder is honoured.
+            Dim strDetailsName As String = strOldfile & Mid(strNewfile, 1, InStrRev(strNewfile, ".") - 1) & "_Details.txt"
+            strName = strOldfile & "Original\" & strNewfile
+
+            If File.Exists(strName) Then
+
+                If File.Exists(strOldfile & strNewfile) Then
+                    File.Delete(strOldfile & strNewfile)
+                End If
+
+                If File.Exists(strDetailsName) Then
+                    Dim strMessage As String = My.Computer.FileSystem.ReadAllText(strDetailsName)
+                    Dim intIndex As Integer = strMessage.IndexOf("madMeasureHDR output")
+                    If intIndex >= 0 Then
+                        strMadMeasure = Mid(strMessage, intIndex + 1)
+                        Dim start = strMadMeasure.IndexOf("----------------------------------------------") + 46
+                        strMadMeasure = Mid(strMessage, 1, intIndex) & Mid(strMadMeasure, 1, start)
+
+                        File.Delete(strDetailsName)
+                        Dim objReader2 As StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(strDetailsName, True)
+                        objReader2.WriteLine(strMadMeasure)
+                        objReader2.Close()
+                    Else
+                        File.Delete(strDetailsName)
+                    End If
+                End If
+
+                File.Move(strName, strOldfile & strNewfile)
+                If Directory.GetFiles(strOldfile & "Original").Length = 0 And Directory.GetDirectories(strOldfile & "Original").Length = 0 Then
+                    Directory.Delete(strOldfile & "Original")
+                End If
+
+                intRestored += 1
+
+            End If
+
+        ElseIf tbFile.Text = "Please select a file or folder" Then
+
+
+            MsgBox("Please choose a .mkv, .mp4, .ts, .webm or .measurements file!")
+
+
+        ElseIf tbFile.Text = "Path(s) have been selected." Then
+
+            ' The marker text is saved before the path list is built.
+            My.Settings.selPath = "Path(s) have been selected."
+            My.Settings.Save()
+            CreateArrayPaths()
+
+            For Each strPath In arrPaths
+                RestoreAllMeasurementFiles(strPath)
+                FillTextBox(tbFile, strPath)
+            Next
+
+            ' The placeholder is put back after each path was shown in turn.
+            FillTextBox(tbFile, My.Settings.selPath)
+
+        End If
+
+        If intRestored = 0 Then
+            MsgBox("No original measurements-file found.")
+        Else
+            MsgBox(intRestored & " original measurements-files restored!")
+        End If
+
+    End Sub
+
+    Private Sub Button1_Click_1(sender As Object, e As EventArgs) Handles Button1.Click
+        If blnPath Then
+            MsgBox("This button only works if a single measurements-file is selected")
+        Else
+            FrmTableDynClip.Show()
+        End If
+    End Sub
+
+    Private Sub OpenFileDialog1_FileOk(sender As Object, e As CancelEventArgs) Handles OpenFileDialog1.FileOk
+        Dim strPath As String = OpenFileDialog1.FileName
+        Dim strFiletyp As String = Mid(strPath, InStrRev(strPath, ".") + 1, Len(strPath) - InStrRev(strPath, "."))
+        If strFiletyp <> "mkv" And strFiletyp <> "ts" And strFiletyp <> "mp4" And strFiletyp <> "measurements" Then
+            MsgBox("Please choose a .mkv, .mp4, .ts or .measurements file!")
+            ' Whatever the reopened dialog leaves in FileName is written to tbFile.
+            OpenFileDialog1.ShowDialog()
+        End If
+        FillTextBox(tbFile, OpenFileDialog1.FileName)
+    End Sub
+
+    Private Sub ButtonMadVR_Click(sender As Object, e As EventArgs) Handles ButtonMadVR.Click
+        FolderBrowserDialog2.ShowDialog()
+        ' The dialog result is not checked, so a cancel writes the current SelectedPath.
+        FillTextBox(TbMadVRPath, FolderBrowserDialog2.SelectedPath)
+    End Sub
+
+    Private Sub ButtonMadMeasure_Click(sender As Object, e As EventArgs) Handles ButtonMadMeasure.Click
+
+        FrmMeasurePath.Show()
+
+    End Sub
+
+    Private Sub ButtonDelete_Click(sender As Object, e As EventArgs) Handles ButtonDelete.Click
+        Dialog1.Show()
+    End Sub
+
+    ''' <summary>
+    ''' These handlers use Click and set Checked themselves.
+    ''' </summary>
+    Private Sub RB_Click(sender As Object, e As EventArgs) Handles RBManual.Click
+
+        RBManual.Checked = True
+        TBTargetNits.ReadOnly = False
+
+        ' Unchecking raises CheckedChanged, which also locks the max, rolling average, display and
+        ' merge boxes.
+        CheckDynTarget.Checked = False
+        TBMinTarget.ReadOnly = True
+        TBMergeScenes.ReadOnly = True
+
+    End Sub
+
+    ''' <summary>
+    ''' Only chapter mode unlocks TBMergeScenes.
+    ''' </summary>
+    Private Sub RBFloNewScene_CheckedChanged(sender As Object, e As EventArgs) Handles RBFloChapter.Click
+
+        RBFloChapter.Checked = True
+        TBTargetNits.ReadOnly = True
+        TBMinTarget.ReadOnly = False
+        TBMergeScenes.ReadOnly = False
+
+    End Sub
+
+    Private Sub RBFlo_CheckedChanged(sender As Object, e As EventArgs) Handles RBFlo.Click
+
+        RBFlo.Checked = True
+        TBTargetNits.ReadOnly = True
+        TBMinTarget.ReadOnly = False
+        TBMergeScenes.ReadOnly = True
+
+    End Sub
+
+    Private Sub Button2_Click_1(sender As Object, e As EventArgs) Handles Button2.Click
+        RenameLog(tbFile.Text)
+
+    End Sub
+
+    Public Sub RenameLog(sourceFolder As String)
+
+        Dim detailsName As String
+        Dim newName As String
+        Dim newPath As String
+        Dim filetyp As String
+        Dim fullName As String
+
+        Dim strMadMeasurePath As String = TbMadMeasure.Text
+
+        ' A path that is not a folder, such as a single file, does nothing here.
+        If Directory.Exists(sourceFolder) Then
+
+            Try
+                Dim subdirectoryEntries As String() = Directory.GetDirectories(sourceFolder)
+                ' Recursive from bottom
+                For Each subdirectory As String In subdirectoryEntries
+                    ' Subfolders are handled before this folder's own files.
+                    RenameLog(subdirectory)
+                Next
+            Catch ex As UnauthorizedAccessException
+                ' A subfolder that cannot be listed is only logged. The files of this folder are
+                ' still processed.
+                Trace.TraceWarning(ex.Message)
+            End Try
+
+            ' Backup folders named "Original" are skipped, so restored copies are never renamed.
+            ' "D:\x\Original" gives "Original".
+            If Mid(sourceFolder, InStrRev(sourceFolder, "\") + 1, Len(sourceFolder) - InStrRev(sourceFolder, "\")) <> "Original" Then
+                Dim fileEntries As String() = Directory.GetFiles(sourceFolder)
+
+                For Each filePath In fileEntries
+
+                    filetyp = Mid(filePath, InStrRev(filePath, ".") + 1, Len(filePath) - InStrRev(filePath, "."))
+
+                    If filetyp = "mkv" Or filetyp = "ts" Or filetyp = "mp4" Then
+                        newName = Mid(filePath, InStrRev(filePath, "\") + 1, Len(filePath) - InStrRev(filePath, "\")) & ".measurements"
+                        If strMadMeasurePath = "Same as movie file" Then
+                            newPath = Mid(filePath, 1, InStrRev(filePath, "\"))
+                        Else
+                            newPath = strMadMeasurePath & "\"
+                        End If
+
+                        fullName = newPath & newName
+                        ' InStr finds the first dot, so "D:\x\film.mkv" gives
+                        ' "D:\x\film_Details.txt", the name without the video extension.
+                        detailsName = Mid(filePath, 1, InStr(filePath, ".") - 1) & "_Details.txt"
+                        ' The target keeps the video extension: "D:\x\film.mkv.measurements" gives
+                        ' "D:\x\film.mkv_Details.txt".
+                        Dim newDetailsName As String = Mid(fullName, 1, InStrRev(fullName, ".") - 1) & "_Details.txt"
+
+                        If File.Exists(detailsName) Then
+                            ' An existing log at the new name is replaced.
+                            If File.Exists(newDetailsName) Then
+                                File.Delete(newDetailsName)
+                            End If
+                            File.Move(detailsName, newDetailsName)
+                        End If
+                    End If
+
+                    If filetyp = "measurements" Then
+                        ' The match is exact, so a trailing backslash in TbMadMeasure prevents it.
+                        If sourceFolder = strMadMeasurePath Then
+                            newName = Mid(filePath, InStrRev(filePath, "\") + 1)
+                            newPath = strMadMeasurePath & "\"
+                            fullName = newPath & newName
+                            Dim fileName As String = Mid(filePath, 1, InStr(filePath, ".") - 1)
+                            detailsName = newPath & Mid(fileName, 1, InStr(fileName, ".") - 1) & "_Details.txt"
+                            Dim originalPath As String = newPath & "Original\" & newName
+                            Dim newDetailsName As String = newPath & fileName & "_Details.txt"
+
+                            If File.Exists(detailsName) Then
+                                File.Move(detailsName, newDetailsName)
+                            End If
+                        End If
+                    End If
+
+                Next
+            End If
+
+        End If
+    End Sub
+
+    Private Sub CheckDynTarget_CheckedChanged(sender As Object, e As EventArgs) Handles CheckDynTarget.CheckedChanged
+        If CheckDynTarget.Checked = False Then
+            TBMaxTarget.ReadOnly = True
+            TBRollAvg.ReadOnly = True
+            TBDisplayNits.ReadOnly = True
+            ' Merge scenes stays locked without a dynamic target, whatever the mode.
+            TBMergeScenes.ReadOnly = True
+        Else
+            TBMaxTarget.ReadOnly = False
+            TBRollAvg.ReadOnly = False
+            TBDisplayNits.ReadOnly = False
+            ' A manual target cannot be used with a dynamic target, so the mode switches to RBFlo.
+            ' Setting Checked in code does not raise Click, so RBFlo_CheckedChanged does not run
+            ' and TBTargetNits keeps its ReadOnly state.
+            If RBManual.Checked = True Then
+                RBManual.Checked = False
+                RBFlo.Checked = True
+            End If
+        End If
+    End Sub
+
+    'Die Dispose-Methode überschreibt Dispose, um die Komponentenliste zu bereinigen.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+End Class
