@@ -1,0 +1,67 @@
+Imports System.Collections.Concurrent
+Imports System.Runtime.ExceptionServices
+Imports System.Threading
+
+''' <summary>
+''' Runs each test's work on one thread, as the program runs on its one UI thread, with the
+''' program's own default form instances (My.Forms).
+''' </summary>
+Friend Module Ui
+    Private ReadOnly work As New BlockingCollection(Of Action)
+    Private ReadOnly uiThread As Thread = StartThread()
+
+    Private Function StartThread() As Thread
+        Dim t As New Thread(Sub()
+                                For Each item In work.GetConsumingEnumerable()
+                                    item()
+                                Next
+                            End Sub)
+        t.IsBackground = True
+        t.SetApartmentState(ApartmentState.STA)
+        t.Start()
+        Return t
+    End Function
+
+    Friend Sub Run(body As Action)
+        Dim failure As ExceptionDispatchInfo = Nothing
+        Using done As New ManualResetEventSlim()
+            work.Add(Sub()
+                         Try
+                             body()
+                         Catch ex As Exception
+                             failure = ExceptionDispatchInfo.Capture(ex)
+                         Finally
+                             done.Set()
+                         End Try
+                     End Sub)
+            done.Wait()
+        End Using
+        If failure IsNot Nothing Then failure.Throw()
+    End Sub
+
+    Friend ReadOnly Property Main As madMeasureDynamicClipping.FrmMain
+        Get
+            Return madMeasureDynamicClipping.My.MyProject.Forms.FrmMain
+        End Get
+    End Property
+
+    Friend ReadOnly Property Settings As madMeasureDynamicClipping.My.MySettings
+        Get
+            Return madMeasureDynamicClipping.My.MySettings.Default
+        End Get
+    End Property
+
+    ''' <summary>Puts every setting back to its default (Mono's Settings.Reset keeps the saved values).</summary>
+    Friend Sub ResetSettings()
+        For Each setting As Configuration.SettingsProperty In Settings.Properties
+            Settings(setting.Name) = ComponentModel.TypeDescriptor.GetConverter(setting.PropertyType).ConvertFromInvariantString(CStr(setting.DefaultValue))
+        Next
+    End Sub
+
+    ''' <summary>Opens the main window on the settings as they are, as the program starts.</summary>
+    Friend Function OpenMain() As madMeasureDynamicClipping.FrmMain
+        Dim form = Main
+        form.Show()
+        Return form
+    End Function
+End Module
