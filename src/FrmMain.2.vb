@@ -530,7 +530,7 @@ Partial Public Class FrmMain
 
                 'creating an array with the output values for display report
                 Dim SceneDisplay(,) As Double
-                ReDim SceneDisplay(IndexSum, 8)
+                ReDim SceneDisplay(IndexSum - 1, 8)
                 Dim IndexDisplay As Integer = 0
 
                 For fr As Integer = 0 To frameNumber - 1

@@ -25,6 +25,7 @@ Partial Public Class FrmMain
 
         ' The old file was deleted above, so opening in append mode starts from an empty file.
         objWriter = My.Computer.FileSystem.OpenTextFileWriter(strDetailsName, True)
+        objWriter.NewLine = vbCrLf
 
         objWriter.WriteLine("madMasureDynamicClipping " & version & " results")
         objWriter.WriteLine("----------------------------------------------")

@@ -179,7 +179,7 @@ Partial Public Class FrmMain
             ' Whatever the reopened dialog leaves in FileName is written to tbFile.
             OpenFileDialog1.ShowDialog()
         End If
-        FillTextBox(tbFile, OpenFileDialog1.FileName)
+        FillTextBox(tbFile, Replace(OpenFileDialog1.FileName, "/", "\"))
     End Sub
 
     Private Sub ButtonMadVR_Click(sender As Object, e As EventArgs) Handles ButtonMadVR.Click
