@@ -7,7 +7,7 @@ Public Class FrmMeasurePath
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         ' ShowDialog blocks, so SelectedPath is read only after the dialog closes.
         FrmMain.FolderBrowserDialog3.ShowDialog()
-        FrmMain.TbMadMeasure.Text = FrmMain.FolderBrowserDialog3.SelectedPath
+        FrmMain.TbMadMeasure.Text = Replace(FrmMain.FolderBrowserDialog3.SelectedPath, "/", "\")
         Close()
     End Sub
 

@@ -60,6 +60,20 @@ Friend Module MeasurementFiles
         Return Write(folder, name, frames.ToArray(), {0, 30, 60})
     End Function
 
+    ''' <summary>
+    ''' A movie for the measuring tool's stand-in: frames of 1000 8-bit PQ codes, dark with a few
+    ''' bright pixels, brighter from frame 30 on.
+    ''' </summary>
+    Friend Function WriteMovie(folder As String, name As String, frames As Integer) As String
+        Dim bytes(frames * 1000 - 1) As Byte
+        For i As Integer = 0 To bytes.Length - 1
+            bytes(i) = CByte(If(i Mod 100 = 0, 200, If(i \ 1000 < 30, 60, 90)))
+        Next
+        Dim path = System.IO.Path.Combine(folder, name)
+        File.WriteAllBytes(path, bytes)
+        Return path
+    End Function
+
     Friend Function NewFolder() As String
         Dim folder = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "mmdc-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(folder)
