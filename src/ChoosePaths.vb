@@ -89,7 +89,7 @@ Public Class ChoosePaths
             FrmMain.tbFile.Text = "Path(s) have been selected."
             CreateArrayPaths()
         Else
-            FrmMain.tbFile.Text = "Please select a file Or folder"
+            FrmMain.tbFile.Text = "Please select a file or folder"
         End If
         Me.Close()
     End Sub

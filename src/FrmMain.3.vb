@@ -597,7 +597,7 @@ Partial Public Class FrmMain
         fileWriter.Close()
 
         ' Im Notepad anzeigen
-        Process.Start(strFileName)
+        Process.Start("notepad", Chr(34) & strFileName & Chr(34))
     End Sub
 
 End Class

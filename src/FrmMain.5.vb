@@ -12,6 +12,7 @@ Partial Public Class FrmMain
     Public Sub ForEachFile(sourceFolder As String)
         Dim measurementsFile, resultFile, origSubfolder, strExtension, strFormat, savepath As String
         Dim madMeasurePath As String = TbMadMeasure.Text
+        sourceFolder = Replace(sourceFolder, "/", "\")
         ' DoEvents lets the UI handle clicks during the walk, which is how blnStop can change
         ' while this runs.
         Application.DoEvents()
@@ -40,6 +41,7 @@ Partial Public Class FrmMain
         ' is exact and case-sensitive.
         If Not Mid(sourceFolder, InStrRev(sourceFolder, "\") + 1, Len(sourceFolder) - InStrRev(sourceFolder, "\")) = "Original" Then '  do not measure files in Original folder
             For Each movieFile As String In Directory.GetFiles(sourceFolder)
+                movieFile = Replace(movieFile, "/", "\")
 
                 ' Both flags are per file and must be reset before each file.
                 blnMeasure = False

@@ -51,11 +51,12 @@ Friend Module Ui
         End Get
     End Property
 
-    ''' <summary>Puts every setting back to its default (Mono's Settings.Reset keeps the saved values).</summary>
+    ''' <summary>Puts every setting back to its default and saves it (Mono's Settings.Reset keeps the saved values).</summary>
     Friend Sub ResetSettings()
         For Each setting As Configuration.SettingsProperty In Settings.Properties
             Settings(setting.Name) = ComponentModel.TypeDescriptor.GetConverter(setting.PropertyType).ConvertFromInvariantString(CStr(setting.DefaultValue))
         Next
+        Settings.Save()
     End Sub
 
     ''' <summary>Opens the main window on the settings as they are, as the program starts.</summary>
