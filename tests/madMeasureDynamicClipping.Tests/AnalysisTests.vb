@@ -22,20 +22,14 @@ Public Class AnalysisTests
 
     ''' <summary>Opens the main window on the default settings and analyses a generated film.</summary>
     Private Shared Sub Analyse(choose As Action(Of madMeasureDynamicClipping.FrmMain), check As Action(Of madMeasureDynamicClipping.FrmMain, String, Byte()))
-        Ui.Run(Sub()
-                   ResetSettings()
-                   Dim form = OpenMain()
-                   Try
-                       choose(form)
-                       Dim film = WriteFilm(NewFolder(), "Film.mkv.measurements")
-                       Dim original = File.ReadAllBytes(film)
-                       ChooseFile(form, film)
-                       form.bStart.PerformClick()
-                       check(form, film, original)
-                   Finally
-                       form.Close()
-                   End Try
-               End Sub)
+        WithMain(Sub(form)
+                     choose(form)
+                     Dim film = WriteFilm(NewFolder(), "Film.mkv.measurements")
+                     Dim original = File.ReadAllBytes(film)
+                     ChooseFile(form, film)
+                     form.bStart.PerformClick()
+                     check(form, film, original)
+                 End Sub)
     End Sub
 
     <Fact>

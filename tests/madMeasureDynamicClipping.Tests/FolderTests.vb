@@ -15,16 +15,10 @@ Public Class FolderTests
     End Sub
 
     Private Shared Sub WithTool(body As Action(Of madMeasureDynamicClipping.FrmMain))
-        Ui.Run(Sub()
-                   ResetSettings()
-                   Dim form = OpenMain()
-                   Try
-                       form.TbMadVRPath.Text = MovieTests.ToolFolder
-                       body(form)
-                   Finally
-                       form.Close()
-                   End Try
-               End Sub)
+        WithMain(Sub(form)
+                     form.TbMadVRPath.Text = MovieTests.ToolFolder
+                     body(form)
+                 End Sub)
     End Sub
 
     <Fact>
@@ -81,31 +75,26 @@ Public Class FolderTests
 
     <Fact>
     Public Sub ChoosePathsOkSavesThePathsAndCancelDoesNot()
-        Ui.Run(Sub()
-                   ResetSettings()
-                   Dim form = OpenMain()
-                   Try
-                       Dim choose = madMeasureDynamicClipping.My.MyProject.Forms.ChoosePaths
-                       choose.Show()
-                       choose.TBPath2.Text = "/films"
-                       choose.BCancel.PerformClick()
-                       Settings.Reload()
-                       Assert.Equal("", Settings.SetPath2)
-                       choose = madMeasureDynamicClipping.My.MyProject.Forms.ChoosePaths
-                       choose.Show()
-                       choose.TBPath2.Text = "/films"
-                       choose.BOK.PerformClick()
-                       Assert.Equal("Path(s) have been selected.", form.tbFile.Text)
-                       Settings.Reload()
-                       Assert.Equal({"/films"}, madMeasureDynamicClipping.ChoosePaths.arrPaths)
-                       choose = madMeasureDynamicClipping.My.MyProject.Forms.ChoosePaths
-                       choose.Show()
-                       choose.TBPath2.Text = ""
-                       choose.BOK.PerformClick()
-                       Assert.Equal("Please select a file or folder", form.tbFile.Text)
-                   Finally
-                       form.Close()
-                   End Try
-               End Sub)
+        WithMain(Sub(form)
+                     Dim choose = madMeasureDynamicClipping.My.MyProject.Forms.ChoosePaths
+                     choose.Show()
+                     choose.TBPath2.Text = "/films"
+                     choose.BCancel.PerformClick()
+                     Settings.Reload()
+                     Assert.Equal("", Settings.SetPath2)
+                     choose = madMeasureDynamicClipping.My.MyProject.Forms.ChoosePaths
+                     choose.Show()
+                     choose.TBPath2.Text = "/films"
+                     choose.BOK.PerformClick()
+                     Assert.Equal("Path(s) have been selected.", form.tbFile.Text)
+                     Settings.Reload()
+                     Assert.Equal("/films", Settings.SetPath2)
+                     Assert.Equal({"/films"}, madMeasureDynamicClipping.ChoosePaths.arrPaths)
+                     choose = madMeasureDynamicClipping.My.MyProject.Forms.ChoosePaths
+                     choose.Show()
+                     choose.TBPath2.Text = ""
+                     choose.BOK.PerformClick()
+                     Assert.Equal("Please select a file or folder", form.tbFile.Text)
+                 End Sub)
     End Sub
 End Class

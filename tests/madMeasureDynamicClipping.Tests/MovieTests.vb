@@ -5,22 +5,16 @@ Public Class MovieTests
     Friend Shared ReadOnly ToolFolder As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c)
 
     Private Shared Sub StartOnMovie(movieBytes As Integer, measureFolder As String, check As Action(Of madMeasureDynamicClipping.FrmMain, String))
-        Ui.Run(Sub()
-                   ResetSettings()
-                   Dim form = OpenMain()
-                   Try
-                       form.TbMadVRPath.Text = ToolFolder
-                       If measureFolder IsNot Nothing Then form.TbMadMeasure.Text = Replace(measureFolder, "/", "\")
-                       Dim folder = NewFolder()
-                       Dim movie = Path.Combine(folder, "Film.mkv")
-                       File.WriteAllBytes(movie, File.ReadAllBytes(WriteMovie(folder, "Film.mkv", 60)).Take(movieBytes).ToArray())
-                       AnalysisTests.ChooseFile(form, movie)
-                       form.bStart.PerformClick()
-                       check(form, folder)
-                   Finally
-                       form.Close()
-                   End Try
-               End Sub)
+        WithMain(Sub(form)
+                     form.TbMadVRPath.Text = ToolFolder
+                     If measureFolder IsNot Nothing Then form.TbMadMeasure.Text = Replace(measureFolder, "/", "\")
+                     Dim folder = NewFolder()
+                     Dim movie = Path.Combine(folder, "Film.mkv")
+                     File.WriteAllBytes(movie, File.ReadAllBytes(WriteMovie(folder, "Film.mkv", 60)).Take(movieBytes).ToArray())
+                     AnalysisTests.ChooseFile(form, movie)
+                     form.bStart.PerformClick()
+                     check(form, folder)
+                 End Sub)
     End Sub
 
     <Fact>

@@ -3,20 +3,14 @@ Public Class StartTests
 
     <Fact>
     Public Sub StartShowsTheMainWindowOnTheDefaultSettings()
-        Ui.Run(Sub()
-                   ResetSettings()
-                   Dim form = OpenMain()
-                   Try
-                       Assert.EndsWith("V3.2.1", form.Text)
-                       Assert.True(form.clbOptions.GetItemChecked(0))
-                       Assert.True(form.clbOptions.GetItemChecked(1))
-                       Assert.False(form.clbOptions.GetItemChecked(2))
-                       Assert.Equal("Please select a file or folder", form.tbFile.Text)
-                       Assert.Equal("Allowed files|*.mkv;*.ts;*.mp4;*.webm;*.measurements|All files|*.*", form.OpenFileDialog1.Filter)
-                   Finally
-                       form.Close()
-                   End Try
-               End Sub)
+        WithMain(Sub(form)
+                     Assert.EndsWith("V3.2.1", form.Text)
+                     Assert.True(form.clbOptions.GetItemChecked(0))
+                     Assert.True(form.clbOptions.GetItemChecked(1))
+                     Assert.False(form.clbOptions.GetItemChecked(2))
+                     Assert.Equal("Please select a file or folder", form.tbFile.Text)
+                     Assert.Equal("Allowed files|*.mkv;*.ts;*.mp4;*.webm;*.measurements|All files|*.*", form.OpenFileDialog1.Filter)
+                 End Sub)
     End Sub
 
     <Fact>

@@ -65,4 +65,17 @@ Friend Module Ui
         form.Show()
         Return form
     End Function
+
+    ''' <summary>Runs body with the main window open on the default settings, and closes it.</summary>
+    Friend Sub WithMain(body As Action(Of madMeasureDynamicClipping.FrmMain))
+        Run(Sub()
+                ResetSettings()
+                Dim form = OpenMain()
+                Try
+                    body(form)
+                Finally
+                    form.Close()
+                End Try
+            End Sub)
+    End Sub
 End Module
