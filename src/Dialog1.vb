@@ -85,7 +85,7 @@ Public Class Dialog1
                     If Directory.GetFiles(strNamebase).Length = 0 And Directory.GetDirectories(strNamebase).Length = 0 Then
                         Directory.Delete(strNamebase)
                     End If
-                ElseIf Mid(strDatei, strDatei.Length - 11, 12) = "_Details.txt" Or Mid(strDatei, strDatei.Length - 11, 12) = "ping_Log.txt" Then
+                ElseIf Mid(strDatei, strDatei.Length - 11, 12) = "_Details.txt" Or strDatei Like "*madMeasureDynamicClipping_Log_*.txt" Then
                     File.Delete(strDatei)
                     countLog += 1
                     If Directory.GetFiles(strNamebase).Length = 0 And Directory.GetDirectories(strNamebase).Length = 0 Then

@@ -222,6 +222,7 @@ next_file2:
     Public Sub RestoreAllMeasurementFiles(sourceFolder As String)
         Dim fileName, origSubfolder, savePath, strExtension As String
         Dim madMeasurePath As String = TbMadMeasure.Text
+        sourceFolder = Replace(sourceFolder, "/", "\")
         If Not Directory.Exists(sourceFolder) Then
             Exit Sub
         End If
@@ -241,6 +242,7 @@ next_file2:
                 savePath = madMeasurePath & "\"
             End If
             For Each fileName In Directory.GetFiles(sourceFolder)
+                fileName = Replace(fileName, "/", "\")
                 strExtension = Mid(fileName, InStrRev(fileName, ".") + 1,
                   Len(fileName) - InStrRev(fileName, "."))
                 ' A measurements file is matched to its backup by its own name.

@@ -249,6 +249,7 @@ Partial Public Class FrmMain
         Dim fullName As String
 
         Dim strMadMeasurePath As String = TbMadMeasure.Text
+        sourceFolder = Replace(sourceFolder, "/", "\")
 
         ' A path that is not a folder, such as a single file, does nothing here.
         If Directory.Exists(sourceFolder) Then
@@ -272,6 +273,7 @@ Partial Public Class FrmMain
                 Dim fileEntries As String() = Directory.GetFiles(sourceFolder)
 
                 For Each filePath In fileEntries
+                    filePath = Replace(filePath, "/", "\")
 
                     filetyp = Mid(filePath, InStrRev(filePath, ".") + 1, Len(filePath) - InStrRev(filePath, "."))
 

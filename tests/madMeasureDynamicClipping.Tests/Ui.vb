@@ -78,4 +78,17 @@ Friend Module Ui
                 End Try
             End Sub)
     End Sub
+
+    ''' <summary>Clicks the button and closes the message box it shows, as a user's OK does.</summary>
+    Friend Sub ClickAndConfirm(button As Button)
+        Using timer As New Windows.Forms.Timer With {.Interval = 50}
+            AddHandler timer.Tick, Sub()
+                                       For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name.Contains("MessageBox")).ToList()
+                                           box.Close()
+                                       Next
+                                   End Sub
+            timer.Start()
+            button.PerformClick()
+        End Using
+    End Sub
 End Module

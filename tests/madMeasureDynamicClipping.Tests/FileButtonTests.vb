@@ -1,0 +1,91 @@
+<Collection("ui")>
+Public Class FileButtonTests
+
+    Private Const Separator As String = "----------------------------------------------"
+
+    Private Shared Sub WithMoviesMeasured(body As Action(Of madMeasureDynamicClipping.FrmMain, String, String))
+        WithMain(Sub(form)
+                     form.TbMadVRPath.Text = MovieTests.ToolFolder
+                     Dim a = NewFolder(), b = NewFolder()
+                     WriteMovie(a, "Film1.mkv", 60)
+                     WriteMovie(Directory.CreateDirectory(Path.Combine(a, "Sub")).FullName, "Film2.mkv", 60)
+                     WriteMovie(b, "Film3.mkv", 60)
+                     FolderTests.StartOnFolders(form, a, b)
+                     body(form, a, b)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RestoreGivesBackTheOriginalOfTheChosenFile()
+        WithMain(Sub(form)
+                     Dim folder = NewFolder()
+                     Dim film = WriteFilm(folder, "Film.mkv.measurements")
+                     Dim original = File.ReadAllBytes(film)
+                     AnalysisTests.ChooseFile(form, film)
+                     form.bStart.PerformClick()
+                     ClickAndConfirm(form.bRestoreOriginal)
+                     Assert.Equal(1, form.intRestored)
+                     Assert.Equal(original, File.ReadAllBytes(film))
+                     Assert.Equal({film}, Directory.GetFileSystemEntries(folder))
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RestoreThroughTheChosenFoldersKeepsOnlyTheMeasuringToolsBlock()
+        WithMoviesMeasured(Sub(form, a, b)
+                               Dim measurement = Path.Combine(a, "Sub", "Film2.mkv.measurements")
+                               Dim measured = File.ReadAllBytes(Path.Combine(a, "Sub", "Original", "Film2.mkv.measurements"))
+                               ClickAndConfirm(form.bRestoreOriginal)
+                               Assert.Equal(3, form.intRestored)
+                               Assert.Equal(measured, File.ReadAllBytes(measurement))
+                               Assert.False(Directory.Exists(Path.Combine(a, "Sub", "Original")))
+                               Assert.False(Directory.Exists(Path.Combine(b, "Original")))
+                               Dim details = File.ReadAllText(Path.Combine(a, "Sub", "Film2.mkv_Details.txt"))
+                               Assert.StartsWith(ChrW(&HFEFF) & "madMasureDynamicClipping V3.2.1 results" & vbCrLf & Separator & vbCrLf & "madMeasureHDR output (", details)
+                               Assert.EndsWith(vbCrLf & Separator & Environment.NewLine, details)
+                               Assert.DoesNotContain("Header", details)
+                           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DeleteRemovesTheMeasurementFilesDetailsAndLogsOfTheChosenFolders()
+        WithMoviesMeasured(Sub(form, a, b)
+                               File.WriteAllBytes(Path.Combine(b, "Cut.mkv.measurements.incomplete"), {0})
+                               Dim before = Directory.GetFiles(a, "*", SearchOption.AllDirectories)
+                               form.ButtonDelete.PerformClick()
+                               madMeasureDynamicClipping.My.MyProject.Forms.Dialog1.Cancel_Button.PerformClick()
+                               Assert.Equal(before, Directory.GetFiles(a, "*", SearchOption.AllDirectories))
+
+                               form.ButtonDelete.PerformClick()
+                               Dim dialog = madMeasureDynamicClipping.My.MyProject.Forms.Dialog1
+                               ClickAndConfirm(dialog.OK_Button)
+                               Assert.Equal(6, dialog.countMeasure)
+                               Assert.Equal(1, dialog.countIncomplete)
+                               Assert.Equal(5, dialog.countLog)
+                               Assert.Equal({"Film1.mkv", "Film2.mkv"}, Directory.GetFiles(a, "*", SearchOption.AllDirectories).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f))
+                               Assert.Equal({"Sub"}, Directory.GetDirectories(a).Select(Function(d) Path.GetFileName(d)))
+                               Assert.Equal({"Film3.mkv"}, Directory.GetFileSystemEntries(b).Select(Function(f) Path.GetFileName(f)))
+
+                               Dim chosen = WriteFilm(a, "Other.mkv.measurements")
+                               AnalysisTests.ChooseFile(form, chosen)
+                               form.ButtonDelete.PerformClick()
+                               madMeasureDynamicClipping.My.MyProject.Forms.Dialog1.OK_Button.PerformClick()
+                               Assert.False(File.Exists(chosen))
+                           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RenameLogGivesOldDetailsFilesTheirNewNameOutsideOriginalFolders()
+        WithMain(Sub(form)
+                     Dim folder = NewFolder()
+                     Dim original = Directory.CreateDirectory(Path.Combine(folder, "Original")).FullName
+                     For Each f In {Path.Combine(folder, "Film.mkv"), Path.Combine(folder, "Film_Details.txt"), Path.Combine(original, "Old.mkv"), Path.Combine(original, "Old_Details.txt")}
+                         File.WriteAllText(f, "x")
+                     Next
+                     form.tbFile.Text = folder
+                     form.Button2.PerformClick()
+                     Assert.Equal({"Film.mkv", "Film.mkv_Details.txt"}, Directory.GetFiles(folder).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f))
+                     Assert.Equal({"Old.mkv", "Old_Details.txt"}, Directory.GetFiles(original).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f))
+                 End Sub)
+    End Sub
+End Class
