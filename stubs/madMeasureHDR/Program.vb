@@ -46,8 +46,8 @@ Module Program
         Next
         Dim sceneEnds As List(Of Integer) = sceneStarts.Skip(1).Concat({frameCount}).ToList()
 
-        Dim words As New List(Of Integer) From {0, 6, 10, sceneStarts.Count, frameCount, If(complete, 1, 0),
-                                                peaks.Max(), CInt(falls.Max()), CInt(falls.Average()), 0}
+        Dim maxCll As Integer = peaks.Max(), maxFall As Integer = CInt(falls.Max()), avgFall As Integer = CInt(falls.Average())
+        Dim words As New List(Of Integer) From {0, 6, 10, sceneStarts.Count, frameCount, If(complete, 1, 0), maxCll, maxFall, avgFall, 0}
         words.AddRange(sceneStarts)
         words.AddRange(sceneEnds)
         For s As Integer = 0 To sceneStarts.Count - 1
@@ -66,7 +66,7 @@ Module Program
 
         Console.WriteLine("Frames: " & frameCount & ", Scenes: " & sceneStarts.Count & ", Complete: " & If(complete, "Yes", "No"))
         Console.WriteLine("")
-        Console.WriteLine("MaxCLL: " & peaks.Max() & ", MaxFALL: " & CInt(falls.Max()) & ", AvgFALL: " & CInt(falls.Average()))
+        Console.WriteLine("MaxCLL: " & maxCll & ", MaxFALL: " & maxFall & ", AvgFALL: " & avgFall)
         Return 0
     End Function
 
