@@ -176,8 +176,9 @@ Partial Public Class FrmMain
         Dim strFiletyp As String = Mid(strPath, InStrRev(strPath, ".") + 1, Len(strPath) - InStrRev(strPath, "."))
         If strFiletyp <> "mkv" And strFiletyp <> "ts" And strFiletyp <> "mp4" And strFiletyp <> "measurements" Then
             MsgBox("Please choose a .mkv, .mp4, .ts or .measurements file!")
-            ' Whatever the reopened dialog leaves in FileName is written to tbFile.
-            OpenFileDialog1.ShowDialog()
+            ' The dialog stays open for another choice; tbFile keeps what it held.
+            e.Cancel = True
+            Exit Sub
         End If
         FillTextBox(tbFile, Replace(OpenFileDialog1.FileName, "/", "\"))
     End Sub

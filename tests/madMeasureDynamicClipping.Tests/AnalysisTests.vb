@@ -4,11 +4,13 @@ Imports System.Reflection
 <Collection("ui")>
 Public Class AnalysisTests
 
-    ''' <summary>Choose file: the dialog hands its file name to the program's FileOk handler.</summary>
-    Friend Shared Sub ChooseFile(form As madMeasureDynamicClipping.FrmMain, path As String)
+    ''' <summary>Choose file: the dialog hands its file name to the program's FileOk handler; True when the handler keeps the dialog open.</summary>
+    Friend Shared Function ChooseFile(form As madMeasureDynamicClipping.FrmMain, path As String) As Boolean
         form.OpenFileDialog1.FileName = path
-        GetType(FileDialog).GetMethod("OnFileOk", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form.OpenFileDialog1, {New CancelEventArgs()})
-    End Sub
+        Dim args As New CancelEventArgs()
+        GetType(FileDialog).GetMethod("OnFileOk", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form.OpenFileDialog1, {args})
+        Return args.Cancel
+    End Function
 
     Private Shared Function FramePeaks(bytes As Byte(), scenes As Integer, frames As Integer) As Double()
         Return Enumerable.Range(0, frames).Select(Function(f) Main.Pq2linear(BitConverter.ToUInt16(bytes, (10 + 3 * scenes) * 4 + 580 * f) / 64000.0) * 10000).ToArray()
@@ -29,6 +31,20 @@ Public Class AnalysisTests
                      ChooseFile(form, film)
                      form.bStart.PerformClick()
                      check(form, film, original)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ChooseFileRefusesOtherTypesAndKeepsTheDialogOpen()
+        WithMain(Sub(form)
+                     Dim film = WriteFilm(NewFolder(), "Film.mkv.measurements")
+                     Dim before = form.tbFile.Text
+                     Dim kept As Boolean
+                     Confirm(Sub() kept = ChooseFile(form, film & ".txt"))
+                     Assert.True(kept)
+                     Assert.Equal(before, form.tbFile.Text)
+                     Assert.False(ChooseFile(form, film))
+                     Assert.Equal(Replace(film, "/", "\"), form.tbFile.Text)
                  End Sub)
     End Sub
 

@@ -81,14 +81,19 @@ Friend Module Ui
 
     ''' <summary>Clicks the button and closes the message box it shows, as a user's OK does.</summary>
     Friend Sub ClickAndConfirm(button As Button)
+        Confirm(AddressOf button.PerformClick)
+    End Sub
+
+    ''' <summary>Runs the action and closes the message box it shows, as a user's OK does; a box of the toolkit's own, such as a file dialog, is closed too.</summary>
+    Friend Sub Confirm(action As Action)
         Using timer As New Windows.Forms.Timer With {.Interval = 50}
             AddHandler timer.Tick, Sub()
-                                       For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name.Contains("MessageBox")).ToList()
+                                       For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Assembly Is GetType(Form).Assembly).ToList()
                                            box.Close()
                                        Next
                                    End Sub
             timer.Start()
-            button.PerformClick()
+            action()
         End Using
     End Sub
 End Module
