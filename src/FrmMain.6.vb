@@ -309,7 +309,7 @@ Partial Public Class FrmMain
                             newName = Mid(filePath, InStrRev(filePath, "\") + 1)
                             newPath = strMadMeasurePath & "\"
                             fullName = newPath & newName
-                            Dim fileName As String = Mid(filePath, 1, InStr(filePath, ".") - 1)
+                            Dim fileName As String = Mid(newName, 1, InStrRev(newName, ".") - 1)
                             detailsName = newPath & Mid(fileName, 1, InStr(fileName, ".") - 1) & "_Details.txt"
                             Dim originalPath As String = newPath & "Original\" & newName
                             Dim newDetailsName As String = newPath & fileName & "_Details.txt"

@@ -88,4 +88,18 @@ Public Class FileButtonTests
                      Assert.Equal({"Old.mkv", "Old_Details.txt"}, Directory.GetFiles(original).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f))
                  End Sub)
     End Sub
+
+    <Fact>
+    Public Sub RenameLogRenamesOldDetailsFilesInTheMeasurementsFolder()
+        WithMain(Sub(form)
+                     Dim folder = NewFolder()
+                     For Each f In {Path.Combine(folder, "Film.mkv.measurements"), Path.Combine(folder, "Film_Details.txt")}
+                         File.WriteAllText(f, "x")
+                     Next
+                     form.TbMadMeasure.Text = Replace(folder, "/", "\")
+                     form.tbFile.Text = folder
+                     form.Button2.PerformClick()
+                     Assert.Equal({"Film.mkv.measurements", "Film.mkv_Details.txt"}, Directory.GetFiles(folder).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f, StringComparer.Ordinal))
+                 End Sub)
+    End Sub
 End Class
