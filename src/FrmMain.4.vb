@@ -654,6 +654,7 @@ Partial Public Class FrmMain
                     countSDR = 0
                     countVideoFiles = 0
                     strIncomplete = ""
+                    strIncBefore = ""
                     'count all video files in folder and subfolders
                     For Each strFormat In arrFormats
                         countVideoFiles = countVideoFiles + Directory.GetFiles(strC, "*." & strFormat, SearchOption.AllDirectories).Length

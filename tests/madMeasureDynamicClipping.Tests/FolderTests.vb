@@ -52,6 +52,7 @@ Public Class FolderTests
                      form.TBRollAvg.Text = "120"
                      StartOnFolders(form, a, b)
                      Assert.Contains("analysed/optimized measurement files: 2" & vbLf, Log(a))
+                     Assert.Contains("List of already existing incomplete files: " & vbLf & "Cut.mkv.measurements" & vbLf & vbLf, Log(b))
                      Assert.Equal(firstOriginal, File.ReadAllBytes(measured))
                      Assert.Equal(firstOriginal.Length + 2 * 60, New FileInfo(Path.Combine(a, "Sub", "Film2.mkv.measurements")).Length)
                  End Sub)
