@@ -172,6 +172,7 @@ Partial Public Class FrmMain
         ' The console is painted now because ReadToEnd below blocks this thread until the tool
         ' closes its output.
         FrmConsole.Update()
+        Application.DoEvents()
 
         'start mMH and save console output into strOutput
         processRun = Process.Start(startInfoMadVR)

@@ -79,6 +79,7 @@ Partial Public Class FrmMain
                         FrmStatus.TBStatus.Text = "Currently processing " & resultFile
                         FrmStatus.Show()
                         FrmStatus.Refresh()
+                        Application.DoEvents()
 
                         strMadMeasure = ""
 
@@ -171,6 +172,7 @@ next_file:
                     FrmStatus.TBStatus.Text = "Currently processing " & resultFile
                     FrmStatus.Show()
                     FrmStatus.Refresh()
+                    Application.DoEvents()
                     strMadMeasure = ""
                     If File.Exists(measurementsFile) Then
                         CheckDetailsFile(detailFile)
