@@ -4,8 +4,7 @@ Public Class FileButtonTests
     Private Const Separator As String = "----------------------------------------------"
 
     Private Shared Sub WithMoviesMeasured(body As Action(Of madMeasureDynamicClipping.FrmMain, String, String))
-        WithMain(Sub(form)
-                     form.TbMadVRPath.Text = MovieTests.ToolFolder
+        WithTool(Sub(form)
                      Dim a = NewFolder(), b = NewFolder()
                      WriteMovie(a, "Film1.mkv", 60)
                      WriteMovie(Directory.CreateDirectory(Path.Combine(a, "Sub")).FullName, "Film2.mkv", 60)

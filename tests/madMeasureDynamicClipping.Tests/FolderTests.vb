@@ -14,13 +14,6 @@ Public Class FolderTests
         form.bStart.PerformClick()
     End Sub
 
-    Private Shared Sub WithTool(body As Action(Of madMeasureDynamicClipping.FrmMain))
-        WithMain(Sub(form)
-                     form.TbMadVRPath.Text = MovieTests.ToolFolder
-                     body(form)
-                 End Sub)
-    End Sub
-
     <Fact>
     Public Sub StartWalksTheFoldersAndSkipsWhatHasTheSameSettings()
         WithTool(Sub(form)

@@ -5,8 +5,7 @@ Public Class MovieTests
     Friend Shared ReadOnly ToolFolder As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c)
 
     Private Shared Sub StartOnMovie(movieBytes As Integer, measureFolder As String, check As Action(Of madMeasureDynamicClipping.FrmMain, String))
-        WithMain(Sub(form)
-                     form.TbMadVRPath.Text = ToolFolder
+        WithTool(Sub(form)
                      If measureFolder IsNot Nothing Then form.TbMadMeasure.Text = Replace(measureFolder, "/", "\")
                      Dim folder = NewFolder()
                      Dim movie = Path.Combine(folder, "Film.mkv")

@@ -79,6 +79,14 @@ Friend Module Ui
             End Sub)
     End Sub
 
+    ''' <summary>Runs body as WithMain does, with the measuring tool's stand-in as the madVR installation.</summary>
+    Friend Sub WithTool(body As Action(Of madMeasureDynamicClipping.FrmMain))
+        WithMain(Sub(form)
+                     form.TbMadVRPath.Text = MovieTests.ToolFolder
+                     body(form)
+                 End Sub)
+    End Sub
+
     ''' <summary>Clicks the button and closes the message box it shows, as a user's OK does.</summary>
     Friend Sub ClickAndConfirm(button As Button)
         Confirm(AddressOf button.PerformClick)
