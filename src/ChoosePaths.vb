@@ -22,46 +22,35 @@ Public Class ChoosePaths
         TBPath10.Text = My.Settings.SetPath10
     End Sub
     Private Sub BPath1_Click(sender As Object, e As EventArgs) Handles BPath1.Click
-        ' The dialog result is not checked, so the box takes whatever SelectedPath holds after the
-        ' dialog closes.
-        FolderBrowser1.ShowDialog()
-        TBPath1.Text = FolderBrowser1.SelectedPath
+        ' A cancelled dialog leaves the box as it was.
+        If FolderBrowser1.ShowDialog() = DialogResult.OK Then TBPath1.Text = FolderBrowser1.SelectedPath
     End Sub
     Private Sub BPath2_Click(sender As Object, e As EventArgs) Handles BPath2.Click
-        FolderBrowser2.ShowDialog()
-        TBPath2.Text = FolderBrowser2.SelectedPath
+        If FolderBrowser2.ShowDialog() = DialogResult.OK Then TBPath2.Text = FolderBrowser2.SelectedPath
     End Sub
     Private Sub BPath3_Click(sender As Object, e As EventArgs) Handles BPath3.Click
-        FolderBrowser3.ShowDialog()
-        TBPath3.Text = FolderBrowser3.SelectedPath
+        If FolderBrowser3.ShowDialog() = DialogResult.OK Then TBPath3.Text = FolderBrowser3.SelectedPath
     End Sub
     Private Sub BPath4_Click(sender As Object, e As EventArgs) Handles BPath4.Click
-        FolderBrowser4.ShowDialog()
-        TBPath4.Text = FolderBrowser4.SelectedPath
+        If FolderBrowser4.ShowDialog() = DialogResult.OK Then TBPath4.Text = FolderBrowser4.SelectedPath
     End Sub
     Private Sub BPath5_Click(sender As Object, e As EventArgs) Handles BPath5.Click
-        FolderBrowser5.ShowDialog()
-        TBPath5.Text = FolderBrowser5.SelectedPath
+        If FolderBrowser5.ShowDialog() = DialogResult.OK Then TBPath5.Text = FolderBrowser5.SelectedPath
     End Sub
     Private Sub BPath6_Click(sender As Object, e As EventArgs) Handles BPath6.Click
-        FolderBrowser6.ShowDialog()
-        TBPath6.Text = FolderBrowser6.SelectedPath
+        If FolderBrowser6.ShowDialog() = DialogResult.OK Then TBPath6.Text = FolderBrowser6.SelectedPath
     End Sub
     Private Sub BPath7_Click(sender As Object, e As EventArgs) Handles BPath7.Click
-        FolderBrowser7.ShowDialog()
-        TBPath7.Text = FolderBrowser7.SelectedPath
+        If FolderBrowser7.ShowDialog() = DialogResult.OK Then TBPath7.Text = FolderBrowser7.SelectedPath
     End Sub
     Private Sub BPath8_Click(sender As Object, e As EventArgs) Handles BPath8.Click
-        FolderBrowser8.ShowDialog()
-        TBPath8.Text = FolderBrowser8.SelectedPath
+        If FolderBrowser8.ShowDialog() = DialogResult.OK Then TBPath8.Text = FolderBrowser8.SelectedPath
     End Sub
     Private Sub BPath9_Click(sender As Object, e As EventArgs) Handles BPath9.Click
-        FolderBrowser9.ShowDialog()
-        TBPath9.Text = FolderBrowser9.SelectedPath
+        If FolderBrowser9.ShowDialog() = DialogResult.OK Then TBPath9.Text = FolderBrowser9.SelectedPath
     End Sub
     Private Sub BPath10_Click(sender As Object, e As EventArgs) Handles BPath10.Click
-        FolderBrowser10.ShowDialog()
-        TBPath10.Text = FolderBrowser10.SelectedPath
+        If FolderBrowser10.ShowDialog() = DialogResult.OK Then TBPath10.Text = FolderBrowser10.SelectedPath
     End Sub
     ''' <summary>
     ''' Closes without calling My.Settings.Save.

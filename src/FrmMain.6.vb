@@ -184,9 +184,8 @@ Partial Public Class FrmMain
     End Sub
 
     Private Sub ButtonMadVR_Click(sender As Object, e As EventArgs) Handles ButtonMadVR.Click
-        FolderBrowserDialog2.ShowDialog()
-        ' The dialog result is not checked, so a cancel writes the current SelectedPath.
-        FillTextBox(TbMadVRPath, FolderBrowserDialog2.SelectedPath)
+        ' A cancel keeps the path.
+        If FolderBrowserDialog2.ShowDialog() = DialogResult.OK Then FillTextBox(TbMadVRPath, FolderBrowserDialog2.SelectedPath)
     End Sub
 
     Private Sub ButtonMadMeasure_Click(sender As Object, e As EventArgs) Handles ButtonMadMeasure.Click

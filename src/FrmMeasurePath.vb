@@ -5,9 +5,8 @@ Public Class FrmMeasurePath
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        ' ShowDialog blocks, so SelectedPath is read only after the dialog closes.
-        FrmMain.FolderBrowserDialog3.ShowDialog()
-        FrmMain.TbMadMeasure.Text = Replace(FrmMain.FolderBrowserDialog3.SelectedPath, "/", "\")
+        ' ShowDialog blocks, so SelectedPath is read only after the dialog closes; a cancel keeps the path.
+        If FrmMain.FolderBrowserDialog3.ShowDialog() = DialogResult.OK Then FrmMain.TbMadMeasure.Text = Replace(FrmMain.FolderBrowserDialog3.SelectedPath, "/", "\")
         Close()
     End Sub
 

@@ -79,6 +79,8 @@ Public Class FolderTests
                      choose = madMeasureDynamicClipping.My.MyProject.Forms.ChoosePaths
                      choose.Show()
                      choose.TBPath2.Text = "/films"
+                     Confirm(AddressOf choose.BPath2.PerformClick)
+                     Assert.Equal("/films", choose.TBPath2.Text)
                      choose.BOK.PerformClick()
                      Assert.Equal("Path(s) have been selected.", form.tbFile.Text)
                      Settings.Reload()

@@ -40,6 +40,11 @@ Public Class MovieTests
                          Assert.True(File.Exists(Path.Combine(measureFolder, "Film.mkv.measurements")))
                          Assert.True(File.Exists(Path.Combine(measureFolder, "Original", "Film.mkv.measurements")))
                          Assert.Contains("Frames: 60", File.ReadAllText(Path.Combine(measureFolder, "Film.mkv_Details.txt")))
+                         Confirm(AddressOf form.ButtonMadVR.PerformClick)
+                         Assert.Equal(ToolFolder, form.TbMadVRPath.Text)
+                         form.ButtonMadMeasure.PerformClick()
+                         Confirm(AddressOf madMeasureDynamicClipping.My.MyProject.Forms.FrmMeasurePath.Button1.PerformClick)
+                         Assert.Equal(Replace(measureFolder, "/", "\"), form.TbMadMeasure.Text)
                      End Sub)
     End Sub
 

@@ -94,7 +94,7 @@ Friend Module Ui
 
     ''' <summary>Runs the action and closes the message box it shows, as a user's OK does; a box of the toolkit's own, such as a file dialog, is closed too.</summary>
     Friend Sub Confirm(action As Action)
-        Using timer As New Windows.Forms.Timer With {.Interval = 50}
+        Using timer As New Windows.Forms.Timer With {.Interval = 300}
             AddHandler timer.Tick, Sub()
                                        For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Assembly Is GetType(Form).Assembly).ToList()
                                            box.Close()
