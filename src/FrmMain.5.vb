@@ -297,7 +297,8 @@ next_file2:
                     End If
                 ElseIf strExtension = "mkv" Or
                        strExtension = "ts" Or
-                       strExtension = "mp4" Then
+                       strExtension = "mp4" Or
+                       strExtension = "webm" Then
                     fileName = Mid(fileName, InStrRev(fileName, "\") + 1,
                  Len(fileName) - InStrRev(fileName, "\")) & ".measurements"
                     Dim detailFile As String = savePath & Mid(fileName, 1, InStrRev(fileName, ".") - 1) & "_Details.txt"

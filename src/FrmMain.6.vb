@@ -174,8 +174,8 @@ Partial Public Class FrmMain
     Private Sub OpenFileDialog1_FileOk(sender As Object, e As CancelEventArgs) Handles OpenFileDialog1.FileOk
         Dim strPath As String = OpenFileDialog1.FileName
         Dim strFiletyp As String = Mid(strPath, InStrRev(strPath, ".") + 1, Len(strPath) - InStrRev(strPath, "."))
-        If strFiletyp <> "mkv" And strFiletyp <> "ts" And strFiletyp <> "mp4" And strFiletyp <> "measurements" Then
-            MsgBox("Please choose a .mkv, .mp4, .ts or .measurements file!")
+        If strFiletyp <> "mkv" And strFiletyp <> "ts" And strFiletyp <> "mp4" And strFiletyp <> "webm" And strFiletyp <> "measurements" Then
+            MsgBox("Please choose a .mkv, .mp4, .ts, .webm or .measurements file!")
             ' The dialog stays open for another choice; tbFile keeps what it held.
             e.Cancel = True
             Exit Sub
@@ -277,7 +277,7 @@ Partial Public Class FrmMain
 
                     filetyp = Mid(filePath, InStrRev(filePath, ".") + 1, Len(filePath) - InStrRev(filePath, "."))
 
-                    If filetyp = "mkv" Or filetyp = "ts" Or filetyp = "mp4" Then
+                    If filetyp = "mkv" Or filetyp = "ts" Or filetyp = "mp4" Or filetyp = "webm" Then
                         newName = Mid(filePath, InStrRev(filePath, "\") + 1, Len(filePath) - InStrRev(filePath, "\")) & ".measurements"
                         If strMadMeasurePath = "Same as movie file" Then
                             newPath = Mid(filePath, 1, InStrRev(filePath, "\"))
@@ -286,9 +286,9 @@ Partial Public Class FrmMain
                         End If
 
                         fullName = newPath & newName
-                        ' InStr finds the first dot, so "D:\x\film.mkv" gives
+                        ' InStrRev finds the last dot, so "D:\x\film.mkv" gives
                         ' "D:\x\film_Details.txt", the name without the video extension.
-                        detailsName = Mid(filePath, 1, InStr(filePath, ".") - 1) & "_Details.txt"
+                        detailsName = Mid(filePath, 1, InStrRev(filePath, ".") - 1) & "_Details.txt"
                         ' The target keeps the video extension: "D:\x\film.mkv.measurements" gives
                         ' "D:\x\film.mkv_Details.txt".
                         Dim newDetailsName As String = Mid(fullName, 1, InStrRev(fullName, ".") - 1) & "_Details.txt"
@@ -309,7 +309,7 @@ Partial Public Class FrmMain
                             newPath = strMadMeasurePath & "\"
                             fullName = newPath & newName
                             Dim fileName As String = Mid(newName, 1, InStrRev(newName, ".") - 1)
-                            detailsName = newPath & Mid(fileName, 1, InStr(fileName, ".") - 1) & "_Details.txt"
+                            detailsName = newPath & Mid(fileName, 1, InStrRev(fileName, ".") - 1) & "_Details.txt"
                             Dim originalPath As String = newPath & "Original\" & newName
                             Dim newDetailsName As String = newPath & fileName & "_Details.txt"
 

@@ -43,6 +43,7 @@ Public Class AnalysisTests
                      Confirm(Sub() kept = ChooseFile(form, film & ".txt"))
                      Assert.True(kept)
                      Assert.Equal(before, form.tbFile.Text)
+                     Confirm(Sub() Assert.False(ChooseFile(form, Path.Combine(Path.GetDirectoryName(film), "Clip.webm"))))
                      Assert.False(ChooseFile(form, film))
                      Assert.Equal(Replace(film, "/", "\"), form.tbFile.Text)
                  End Sub)

@@ -47,6 +47,24 @@ Public Class FileButtonTests
     End Sub
 
     <Fact>
+    Public Sub RestoreThroughTheChosenFoldersFindsAMoviesOriginalInTheMeasurementsFolder()
+        WithMain(Sub(form)
+                     Dim movies = NewFolder(), measurements = NewFolder()
+                     File.WriteAllText(Path.Combine(movies, "Clip.webm"), "x")
+                     Dim measurement = WriteFilm(measurements, "Clip.webm.measurements")
+                     Dim original = File.ReadAllBytes(measurement)
+                     File.Move(measurement, Path.Combine(Directory.CreateDirectory(Path.Combine(measurements, "Original")).FullName, "Clip.webm.measurements"))
+                     File.WriteAllText(measurement, "rewritten")
+                     form.TbMadMeasure.Text = Replace(measurements, "/", "\")
+                     Settings.SetPath1 = movies
+                     form.tbFile.Text = "Path(s) have been selected."
+                     ClickAndConfirm(form.bRestoreOriginal)
+                     Assert.Equal(1, form.intRestored)
+                     Assert.Equal(original, File.ReadAllBytes(measurement))
+                 End Sub)
+    End Sub
+
+    <Fact>
     Public Sub DeleteRemovesTheMeasurementFilesDetailsAndLogsOfTheChosenFolders()
         WithMoviesMeasured(Sub(form, a, b)
                                File.WriteAllBytes(Path.Combine(b, "Cut.mkv.measurements.incomplete"), {0})
@@ -78,12 +96,12 @@ Public Class FileButtonTests
         WithMain(Sub(form)
                      Dim folder = NewFolder()
                      Dim original = Directory.CreateDirectory(Path.Combine(folder, "Original")).FullName
-                     For Each f In {Path.Combine(folder, "Film.mkv"), Path.Combine(folder, "Film_Details.txt"), Path.Combine(original, "Old.mkv"), Path.Combine(original, "Old_Details.txt")}
+                     For Each f In {Path.Combine(folder, "Film.mkv"), Path.Combine(folder, "Film_Details.txt"), Path.Combine(folder, "The.Film.mkv"), Path.Combine(folder, "The.Film_Details.txt"), Path.Combine(folder, "Clip.webm"), Path.Combine(folder, "Clip_Details.txt"), Path.Combine(original, "Old.mkv"), Path.Combine(original, "Old_Details.txt")}
                          File.WriteAllText(f, "x")
                      Next
                      form.tbFile.Text = folder
                      form.Button2.PerformClick()
-                     Assert.Equal({"Film.mkv", "Film.mkv_Details.txt"}, Directory.GetFiles(folder).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f))
+                     Assert.Equal({"Clip.webm", "Clip.webm_Details.txt", "Film.mkv", "Film.mkv_Details.txt", "The.Film.mkv", "The.Film.mkv_Details.txt"}, Directory.GetFiles(folder).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f, StringComparer.Ordinal))
                      Assert.Equal({"Old.mkv", "Old_Details.txt"}, Directory.GetFiles(original).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f))
                  End Sub)
     End Sub
@@ -92,13 +110,13 @@ Public Class FileButtonTests
     Public Sub RenameLogRenamesOldDetailsFilesInTheMeasurementsFolder()
         WithMain(Sub(form)
                      Dim folder = NewFolder()
-                     For Each f In {Path.Combine(folder, "Film.mkv.measurements"), Path.Combine(folder, "Film_Details.txt")}
+                     For Each f In {Path.Combine(folder, "Film.mkv.measurements"), Path.Combine(folder, "Film_Details.txt"), Path.Combine(folder, "The.Film.mkv.measurements"), Path.Combine(folder, "The.Film_Details.txt")}
                          File.WriteAllText(f, "x")
                      Next
                      form.TbMadMeasure.Text = Replace(folder, "/", "\")
                      form.tbFile.Text = folder
                      form.Button2.PerformClick()
-                     Assert.Equal({"Film.mkv.measurements", "Film.mkv_Details.txt"}, Directory.GetFiles(folder).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f, StringComparer.Ordinal))
+                     Assert.Equal({"Film.mkv.measurements", "Film.mkv_Details.txt", "The.Film.mkv.measurements", "The.Film.mkv_Details.txt"}, Directory.GetFiles(folder).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f, StringComparer.Ordinal))
                  End Sub)
     End Sub
 End Class
