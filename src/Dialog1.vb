@@ -53,8 +53,7 @@ Public Class Dialog1
 
             Dim directories() As String
             ' Subfolders go first so they can empty and remove themselves before this folder's
-            ' files are checked. An access error below skips the remaining subfolders, but this
-            ' folder's files are still handled.
+            ' files are checked. A folder that cannot be listed is logged and skipped.
             Try
                 directories = Directory.GetDirectories(sourceFolder)
                 Dim subdirectory As String
@@ -68,7 +67,7 @@ Public Class Dialog1
 
             strNamebase = sourceFolder & "\"
 
-            For Each strDatei In Directory.GetFiles(sourceFolder)
+            For Each strDatei In FrmMain.ReadableFiles(sourceFolder)
                 strName = Mid(strDatei, InStrRev(strDatei, ".") + 1, Len(strDatei) - InStrRev(strDatei, "."))
                 If strName = "measurements" Then
                     File.Delete(strDatei)

@@ -658,10 +658,10 @@ Partial Public Class FrmMain
                     strIncBefore = ""
                     'count all video files in folder and subfolders
                     For Each strFormat In arrFormats
-                        countVideoFiles = countVideoFiles + Directory.GetFiles(strC, "*." & strFormat, SearchOption.AllDirectories).Length
+                        countVideoFiles = countVideoFiles + CountFiles(strC, "*." & strFormat)
                     Next
                     'count all measurements files in folder and subfolders
-                    countMeasureFiles = Directory.GetFiles(strC, "*.measurements", System.IO.SearchOption.AllDirectories).Length
+                    countMeasureFiles = CountFiles(strC, "*.measurements")
                     'For each file: do all details work
                     ForEachFile(strC)
                     FillTextBox(tbFile, strC)
@@ -679,6 +679,23 @@ Partial Public Class FrmMain
         GC.Collect()
 
     End Sub
+
+    ''' <summary>
+    ''' Counts the files matching the pattern in the folder and its subfolders, as
+    ''' SearchOption.AllDirectories does, but leaves out a folder that cannot be read.
+    ''' </summary>
+    Private Function CountFiles(folder As String, pattern As String) As Integer
+        Dim count As Integer = 0
+        Try
+            count = Directory.GetFiles(folder, pattern).Length
+            For Each subfolder As String In Directory.GetDirectories(folder)
+                count += CountFiles(subfolder, pattern)
+            Next
+        Catch ex As UnauthorizedAccessException
+            Trace.TraceWarning(ex.Message)
+        End Try
+        Return count
+    End Function
 
 #End Region
 

@@ -40,7 +40,7 @@ Partial Public Class FrmMain
         ' Takes the last path segment, e.g. "D:\Movies\Original" gives "Original". The comparison
         ' is exact and case-sensitive.
         If Not Mid(sourceFolder, InStrRev(sourceFolder, "\") + 1, Len(sourceFolder) - InStrRev(sourceFolder, "\")) = "Original" Then '  do not measure files in Original folder
-            For Each movieFile As String In Directory.GetFiles(sourceFolder)
+            For Each movieFile As String In ReadableFiles(sourceFolder)
                 movieFile = Replace(movieFile, "/", "\")
 
                 ' Both flags are per file and must be reset before each file.
@@ -217,6 +217,19 @@ next_file2:
     End Sub
 
     ''' <summary>
+    ''' The files of the folder; a folder that cannot be read is logged and gives none, so the
+    ''' walks go on with the next folder.
+    ''' </summary>
+    Public Function ReadableFiles(folder As String) As String()
+        Try
+            Return Directory.GetFiles(folder)
+        Catch ex As UnauthorizedAccessException
+            Trace.TraceWarning(ex.Message)
+            Return {}
+        End Try
+    End Function
+
+    ''' <summary>
     ''' Recursively moves backups from the Original subfolder back over the current measurement
     ''' files and trims the details file. intRestored is not reset here, so counts add up across
     ''' calls.
@@ -243,7 +256,7 @@ next_file2:
             Else
                 savePath = madMeasurePath & "\"
             End If
-            For Each fileName In Directory.GetFiles(sourceFolder)
+            For Each fileName In ReadableFiles(sourceFolder)
                 fileName = Replace(fileName, "/", "\")
                 strExtension = Mid(fileName, InStrRev(fileName, ".") + 1,
                   Len(fileName) - InStrRev(fileName, "."))

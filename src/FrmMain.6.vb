@@ -270,7 +270,7 @@ Partial Public Class FrmMain
             ' Backup folders named "Original" are skipped, so restored copies are never renamed.
             ' "D:\x\Original" gives "Original".
             If Mid(sourceFolder, InStrRev(sourceFolder, "\") + 1, Len(sourceFolder) - InStrRev(sourceFolder, "\")) <> "Original" Then
-                Dim fileEntries As String() = Directory.GetFiles(sourceFolder)
+                Dim fileEntries As String() = ReadableFiles(sourceFolder)
 
                 For Each filePath In fileEntries
                     filePath = Replace(filePath, "/", "\")
