@@ -177,6 +177,8 @@ Partial Public Class FrmMain
         'start mMH and save console output into strOutput
         processRun = Process.Start(startInfoMadVR)
         strOutput = processRun.StandardOutput.ReadToEnd()
+        processRun.WaitForExit()
+        processRun.Dispose()
 
         ' The tool writes "<video>.measurements" next to the video. A complete file is checked
         ' before an incomplete one. blnMeasure tells WriteTXT to parse strOutput.

@@ -336,12 +336,11 @@ Partial Public Class FrmMain
             TBMaxTarget.ReadOnly = False
             TBRollAvg.ReadOnly = False
             TBDisplayNits.ReadOnly = False
-            ' A manual target cannot be used with a dynamic target, so the mode switches to RBFlo.
-            ' Setting Checked in code does not raise Click, so RBFlo_CheckedChanged does not run
-            ' and TBTargetNits keeps its ReadOnly state.
+            ' A manual target cannot be used with a dynamic target, so the mode switches to RBFlo,
+            ' through its Click handler so that its boxes are locked and unlocked as a click does.
             If RBManual.Checked = True Then
                 RBManual.Checked = False
-                RBFlo.Checked = True
+                RBFlo_CheckedChanged(RBFlo, e)
             End If
         End If
     End Sub
