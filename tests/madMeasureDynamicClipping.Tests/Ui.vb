@@ -93,6 +93,7 @@ Friend Module Ui
     End Sub
 
     ''' <summary>Runs the action and closes the message box it shows, as a user's OK does; a box of the toolkit's own, such as a file dialog, is closed too.</summary>
+    ''' <remarks>The 300 ms wait is for Mono's folder dialog, which hangs when it is closed at once after a measuring run.</remarks>
     Friend Sub Confirm(action As Action)
         Using timer As New Windows.Forms.Timer With {.Interval = 300}
             AddHandler timer.Tick, Sub()
