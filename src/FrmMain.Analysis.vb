@@ -235,7 +235,7 @@ Partial Public Class FrmMain
     ''' <summary>
     ''' StartAnalysis runs synchronously here, so the form stays unresponsive until analysis ends.
     ''' </summary>
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles bStart.Click
+    Private Sub bStart_Click(sender As Object, e As EventArgs) Handles bStart.Click
 
         StartAnalysis()
 

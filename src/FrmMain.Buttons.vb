@@ -8,7 +8,7 @@ Partial Public Class FrmMain
 
     'Wird vom Windows Form-Designer benötigt.
 
-    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles bRestoreOriginal.Click
+    Private Sub bRestoreOriginal_Click(sender As Object, e As EventArgs) Handles bRestoreOriginal.Click
 
         ' The count starts fresh for every click; the summary at the end reports it.
         intRestored = 0
@@ -163,7 +163,7 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub Button1_Click_1(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         If blnPath Then
             MsgBox("This button only works if a single measurements-file is selected")
         Else
@@ -201,7 +201,7 @@ Partial Public Class FrmMain
     ''' <summary>
     ''' These handlers use Click and set Checked themselves.
     ''' </summary>
-    Private Sub RB_Click(sender As Object, e As EventArgs) Handles RBManual.Click
+    Private Sub RBManual_Click(sender As Object, e As EventArgs) Handles RBManual.Click
 
         RBManual.Checked = True
         TBTargetNits.ReadOnly = False
@@ -217,7 +217,7 @@ Partial Public Class FrmMain
     ''' <summary>
     ''' Only chapter mode unlocks TBMergeScenes.
     ''' </summary>
-    Private Sub RBFloNewScene_CheckedChanged(sender As Object, e As EventArgs) Handles RBFloChapter.Click
+    Private Sub RBFloChapter_Click(sender As Object, e As EventArgs) Handles RBFloChapter.Click
 
         RBFloChapter.Checked = True
         TBTargetNits.ReadOnly = True
@@ -226,7 +226,7 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub RBFlo_CheckedChanged(sender As Object, e As EventArgs) Handles RBFlo.Click
+    Private Sub RBFlo_Click(sender As Object, e As EventArgs) Handles RBFlo.Click
 
         RBFlo.Checked = True
         TBTargetNits.ReadOnly = True
@@ -235,7 +235,7 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub Button2_Click_1(sender As Object, e As EventArgs) Handles Button2.Click
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         RenameLog(tbFile.Text)
 
     End Sub
@@ -340,7 +340,7 @@ Partial Public Class FrmMain
             ' through its Click handler so that its boxes are locked and unlocked as a click does.
             If RBManual.Checked = True Then
                 RBManual.Checked = False
-                RBFlo_CheckedChanged(RBFlo, e)
+                RBFlo_Click(RBFlo, e)
             End If
         End If
     End Sub

@@ -374,7 +374,7 @@ next_file2:
     End Sub
 
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Me.Size = New Size(860, 640)
         Me.Location = New Point(50, 10)
@@ -473,7 +473,7 @@ next_file2:
 
     End Sub
 
-    Private Sub Form1_FormClosing(sender As System.Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub FrmMain_FormClosing(sender As System.Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' save settings on exit
         My.Settings.SetFileFolder = tbFile.Text
         My.Settings.MaxClipHLSet = tbMaxClipHL.Text
@@ -504,7 +504,7 @@ next_file2:
 
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bChooseFile.Click
+    Private Sub bChooseFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bChooseFile.Click
         OpenFileDialog1.ShowDialog()
 
     End Sub

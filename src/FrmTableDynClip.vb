@@ -1,5 +1,5 @@
 Public Class FrmTableDynClip
-    Private Sub FrmDecompressed_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub FrmTableDynClip_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.Size = New Size(680, 600)
         Dim table As New DataTable
         ' Load the schema first, because DataTable.ReadXml cannot work out the columns on its own.
