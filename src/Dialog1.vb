@@ -49,7 +49,7 @@ Public Class Dialog1
 
             Dim strDatei As String
             Dim strNamebase As String
-            Dim strName As String
+            Dim strExtension As String
 
             Dim directories() As String
             ' Subfolders go first so they can empty and remove themselves before this folder's
@@ -68,8 +68,8 @@ Public Class Dialog1
             strNamebase = sourceFolder & "\"
 
             For Each strDatei In FrmMain.ReadableFiles(sourceFolder)
-                strName = Mid(strDatei, InStrRev(strDatei, ".") + 1, Len(strDatei) - InStrRev(strDatei, "."))
-                If strName = "measurements" Then
+                strExtension = Mid(strDatei, InStrRev(strDatei, ".") + 1, Len(strDatei) - InStrRev(strDatei, "."))
+                If strExtension = "measurements" Then
                     File.Delete(strDatei)
                     countMeasure += 1
                     ' GetFiles was read once before the loop, so this is only true after the last
@@ -78,7 +78,7 @@ Public Class Dialog1
                     If Directory.GetFiles(strNamebase).Length = 0 And Directory.GetDirectories(strNamebase).Length = 0 Then
                         Directory.Delete(strNamebase)
                     End If
-                ElseIf strName = "incomplete" Then
+                ElseIf strExtension = "incomplete" Then
                     File.Delete(strDatei)
                     countIncomplete += 1
                     If Directory.GetFiles(strNamebase).Length = 0 And Directory.GetDirectories(strNamebase).Length = 0 Then

@@ -150,7 +150,7 @@ Partial Public Class FrmMain
     Public Sub MadMeasureHDR(file As String)
         ' TbMadMeasure holds the destination folder for measurement files, or the literal "Same as
         ' movie file". TbMadVRPath holds the folder containing the executable.
-        Dim strMadVRPath As String = TbMadMeasure.Text
+        Dim strMeasureFolder As String = TbMadMeasure.Text
 
         Dim strFileNameMadMeas As String = TbMadVRPath.Text & "\madMeasureHDR.exe"
 
@@ -186,11 +186,11 @@ Partial Public Class FrmMain
             countMeasure = countMeasure + 1
             blnMeasure = True
 
-            If strMadVRPath <> "Same as movie file" Then
+            If strMeasureFolder <> "Same as movie file" Then
                 ' Mid gives the file name with extension. For example "D:\M\Film.mkv" becomes
                 ' "<folder>\Film.mkv.measurements". File.Move throws if that target already
                 ' exists.
-                IO.File.Move(file & ".measurements", strMadVRPath & "\" & Mid(file, InStrRev(file, "\") + 1, (Len(file) - InStrRev(file, "\"))) & ".measurements")
+                IO.File.Move(file & ".measurements", strMeasureFolder & "\" & Mid(file, InStrRev(file, "\") + 1, (Len(file) - InStrRev(file, "\"))) & ".measurements")
             End If
 
         ElseIf IO.File.Exists(file & ".measurements.incomplete") Then
@@ -199,8 +199,8 @@ Partial Public Class FrmMain
             strIncomplete = strIncomplete & Mid(file, InStrRev(file, "\") + 1, (Len(file) - InStrRev(file, "\"))) & ";"
             blnMeasure = True
 
-            If strMadVRPath <> "Same as movie file" Then
-                IO.File.Move(file & ".measurements.incomplete", strMadVRPath & "\" & Mid(file, InStrRev(file, "\") + 1, (Len(file) - InStrRev(file, "\"))) & ".measurements.incomplete")
+            If strMeasureFolder <> "Same as movie file" Then
+                IO.File.Move(file & ".measurements.incomplete", strMeasureFolder & "\" & Mid(file, InStrRev(file, "\") + 1, (Len(file) - InStrRev(file, "\"))) & ".measurements.incomplete")
             End If
         Else
             'no measurement file exists --> video probably SDR
@@ -521,10 +521,10 @@ Partial Public Class FrmMain
 
         Dim fullPath As String = tbFile.Text
 
-        Dim strFile As String
-        Dim strFileName As String
-        Dim strMeasureFile As String
         Dim strMeasureIncomplete As String
+        Dim strDetailsName As String
+        Dim strMeasureFile As String
+        Dim strMeasurePath As String
         Dim strMeasureOriginal As String
         Dim strFolderOriginal As String
         Dim madMeasureFolder As String = TbMadMeasure.Text
@@ -570,36 +570,36 @@ Partial Public Class FrmMain
                 ' "D:\M\Film.mkv.measurements", the .incomplete variant, the details file
                 ' "D:\M\Film.mkv_Details.txt" and the original
                 ' "D:\M\Original\Film.mkv.measurements".
-                strMeasureIncomplete = strFolderOriginal & strMeasureFile
-                strFile = strMeasureIncomplete & ".incomplete"
+                strMeasurePath = strFolderOriginal & strMeasureFile
+                strMeasureIncomplete = strMeasurePath & ".incomplete"
 
-                strFileName = Mid(strMeasureIncomplete, 1, InStrRev(strMeasureIncomplete, ".") - 1) & "_Details.txt"
+                strDetailsName = Mid(strMeasurePath, 1, InStrRev(strMeasurePath, ".") - 1) & "_Details.txt"
 
                 strMeasureOriginal = strFolderOriginal & "Original\" & strMeasureFile
 
                 ' WriteTXT derives the details file name from tbFile, so tbFile must hold the
                 ' measurement path before WriteTXT runs. A later Start then begins from the
                 ' .measurements file.
-                tbFile.Text = strMeasureIncomplete
+                tbFile.Text = strMeasurePath
 
                 ' Clear the block so WriteTXT cannot reuse the previous file's madMeasureHDR
                 ' output. CheckDetailsFile refills it only when a details file exists.
                 strMadMeasure = ""
-                If File.Exists(strMeasureIncomplete) Then
+                If File.Exists(strMeasurePath) Then
                     ' This must run before WriteTXT, because WriteTXT deletes and rewrites the
                     ' details file this reads.
-                    CheckDetailsFile(strFileName)
+                    CheckDetailsFile(strDetailsName)
                 End If
 
 
                 If File.Exists(strMeasureOriginal) Then
                     'If original measurement file is present --> move file
-                    If File.Exists(strMeasureIncomplete) Then
+                    If File.Exists(strMeasurePath) Then
                         ' File.Move does not overwrite, so the processed file is removed before
                         ' the original takes its place.
-                        File.Delete(strMeasureIncomplete)
+                        File.Delete(strMeasurePath)
                     End If
-                    File.Move(strMeasureOriginal, strMeasureIncomplete)
+                    File.Move(strMeasureOriginal, strMeasurePath)
 
                     'If Original folder is present --> delete
                     If Directory.GetFiles(strFolderOriginal & "Original").Length = 0 And Directory.GetDirectories(strFolderOriginal & "Original").Length = 0 Then
@@ -609,24 +609,24 @@ Partial Public Class FrmMain
                     FrmConsole.TbConsole.Text = ""
                     ImportData()
                     WriteTXT()
-                ElseIf Not File.Exists(strMeasureIncomplete) Then
+                ElseIf Not File.Exists(strMeasurePath) Then
                     ' A measurement left incomplete by an earlier run is only counted and listed.
                     ' It is neither imported nor measured again.
-                    If File.Exists(strFile) Then
+                    If File.Exists(strMeasureIncomplete) Then
                         countIncBefore = countIncBefore + 1
-                        strIncBefore = (strIncBefore & Mid(strMeasureIncomplete, InStrRev(strMeasureIncomplete, "\") + 1, Len(strMeasureIncomplete) - InStrRev(strMeasureIncomplete, "\"))) & ";"
+                        strIncBefore = (strIncBefore & Mid(strMeasurePath, InStrRev(strMeasurePath, "\") + 1, Len(strMeasurePath) - InStrRev(strMeasurePath, "\"))) & ";"
                     Else
                         'measurement file and incomplete file & original file does not exist --> madMeasure
                         FrmConsole.TbConsole.Text = ""
                         MadMeasureHDR(fullPath)
                         ' Only a complete measurement at the expected path is imported. An
                         ' incomplete result keeps its .incomplete name and is skipped.
-                        If File.Exists(strMeasureIncomplete) Then
+                        If File.Exists(strMeasurePath) Then
                             ImportData()
                             WriteTXT()
                         End If
                     End If
-                ElseIf File.Exists(strMeasureIncomplete) Then
+                ElseIf File.Exists(strMeasurePath) Then
                     'measurement file does exist --> import data
                     ImportData()
                     WriteTXT()

@@ -13,9 +13,9 @@ Partial Public Class FrmMain
         ' The count starts fresh for every click; the summary at the end reports it.
         intRestored = 0
 
-        Dim strOldfile As String
-        Dim strNewfile As String
-        Dim strName As String
+        Dim strMeasureFolder As String
+        Dim strMeasureFile As String
+        Dim strOriginalFile As String
 
         Dim strMadMeasurePath As String = TbMadMeasure.Text
         Dim strPath As String = tbFile.Text
@@ -24,9 +24,9 @@ Partial Public Class FrmMain
         If strMadMeasurePath = "Same as movie file" Then
             ' The folder part keeps its trailing backslash. A path without "\" gives an empty
             ' folder.
-            strOldfile = Mid(strPath, 1, InStrRev(strPath, "\"))
+            strMeasureFolder = Mid(strPath, 1, InStrRev(strPath, "\"))
         Else
-            strOldfile = strMadMeasurePath & "\"
+            strMeasureFolder = strMadMeasurePath & "\"
         End If
 
         ' This takes the text after the last dot: "D:\x\film.mkv" gives "mkv". A name with no dot
@@ -35,18 +35,18 @@ Partial Public Class FrmMain
 
         If strFiletyp = "measurements" Then
 
-            strNewfile = Mid(strPath, InStrRev(strPath, "\") + 1, Len(strPath) - InStrRev(strPath, "\"))
+            strMeasureFile = Mid(strPath, InStrRev(strPath, "\") + 1, Len(strPath) - InStrRev(strPath, "\"))
             ' The details log sits beside the selected file: "D:\x\film.mkv.measurements" gives
             ' "D:\x\film.mkv_Details.txt".
             Dim strDetailsName As String = Mid(strPath, 1, InStrRev(strPath, ".") - 1) & "_Details.txt"
-            strName = strOldfile & "Original\" & strNewfile
+            strOriginalFile = strMeasureFolder & "Original\" & strMeasureFile
 
-            If File.Exists(strName) Then
+            If File.Exists(strOriginalFile) Then
 
                 ' File.Move throws if the destination exists, so any current measurements file is
                 ' removed first.
-                If File.Exists(strOldfile & strNewfile) Then
-                    File.Delete(strOldfile & strNewfile)
+                If File.Exists(strMeasureFolder & strMeasureFile) Then
+                    File.Delete(strMeasureFolder & strMeasureFile)
                 End If
 
                 If File.Exists(strDetailsName) Then
@@ -68,20 +68,20 @@ Partial Public Class FrmMain
                         ' The file must be deleted first because the writer opens in append mode.
                         ' Otherwise the trimmed text would be added after the old content.
                         File.Delete(strDetailsName)
-                        Dim objReader2 As StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(strDetailsName, True)
-                        objReader2.WriteLine(strMadMeasure)
-                        objReader2.Close()
+                        Dim objWriter As StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(strDetailsName, True)
+                        objWriter.WriteLine(strMadMeasure)
+                        objWriter.Close()
                     Else
                         File.Delete(strDetailsName)
                     End If
 
                 End If
 
-                File.Move(strName, strPath)
+                File.Move(strOriginalFile, strPath)
                 ' Directory.Delete without recursion needs an empty folder. Both counts are
                 ' checked so that other backups in "Original" keep it alive.
-                If Directory.GetFiles(strOldfile & "Original").Length = 0 And Directory.GetDirectories(strOldfile & "Original").Length = 0 Then
-                    Directory.Delete(strOldfile & "Original")
+                If Directory.GetFiles(strMeasureFolder & "Original").Length = 0 And Directory.GetDirectories(strMeasureFolder & "Original").Length = 0 Then
+                    Directory.Delete(strMeasureFolder & "Original")
                 End If
 
                 intRestored += 1
@@ -92,18 +92,18 @@ Partial Public Class FrmMain
 
         ElseIf strFiletyp = "mkv" Or strFiletyp = "ts" Or strFiletyp = "mp4" Or strFiletyp = "webm" Then
 
-            ' "D:\x\film.mkv" gives "film.mkv.measurements", which is looked up in strOldfile
+            ' "D:\x\film.mkv" gives "film.mkv.measurements", which is looked up in strMeasureFolder
             ' rather than beside the movie.
-            strNewfile = Mid(strPath, InStrRev(strPath, "\") + 1, Len(strPath) - InStrRev(strPath, "\")) & ".measurements"
-            ' Unlike the .measurements branch, the details log is taken from strOldfile, so a
+            strMeasureFile = Mid(strPath, InStrRev(strPath, "\") + 1, Len(strPath) - InStrRev(strPath, "\")) & ".measurements"
+            ' Unlike the .measurements branch, the details log is taken from strMeasureFolder, so a
             ' separate measurement folder is honoured.
-            Dim strDetailsName As String = strOldfile & Mid(strNewfile, 1, InStrRev(strNewfile, ".") - 1) & "_Details.txt"
-            strName = strOldfile & "Original\" & strNewfile
+            Dim strDetailsName As String = strMeasureFolder & Mid(strMeasureFile, 1, InStrRev(strMeasureFile, ".") - 1) & "_Details.txt"
+            strOriginalFile = strMeasureFolder & "Original\" & strMeasureFile
 
-            If File.Exists(strName) Then
+            If File.Exists(strOriginalFile) Then
 
-                If File.Exists(strOldfile & strNewfile) Then
-                    File.Delete(strOldfile & strNewfile)
+                If File.Exists(strMeasureFolder & strMeasureFile) Then
+                    File.Delete(strMeasureFolder & strMeasureFile)
                 End If
 
                 If File.Exists(strDetailsName) Then
@@ -115,17 +115,17 @@ Partial Public Class FrmMain
                         strMadMeasure = Mid(strMessage, 1, intIndex) & Mid(strMadMeasure, 1, start)
 
                         File.Delete(strDetailsName)
-                        Dim objReader2 As StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(strDetailsName, True)
-                        objReader2.WriteLine(strMadMeasure)
-                        objReader2.Close()
+                        Dim objWriter As StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(strDetailsName, True)
+                        objWriter.WriteLine(strMadMeasure)
+                        objWriter.Close()
                     Else
                         File.Delete(strDetailsName)
                     End If
                 End If
 
-                File.Move(strName, strOldfile & strNewfile)
-                If Directory.GetFiles(strOldfile & "Original").Length = 0 And Directory.GetDirectories(strOldfile & "Original").Length = 0 Then
-                    Directory.Delete(strOldfile & "Original")
+                File.Move(strOriginalFile, strMeasureFolder & strMeasureFile)
+                If Directory.GetFiles(strMeasureFolder & "Original").Length = 0 And Directory.GetDirectories(strMeasureFolder & "Original").Length = 0 Then
+                    Directory.Delete(strMeasureFolder & "Original")
                 End If
 
                 intRestored += 1

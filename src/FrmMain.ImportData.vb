@@ -166,7 +166,7 @@ Partial Public Class FrmMain
         Dim LastIndex As Integer
         Dim PercentTarget As Double
         Dim B, C, D, E, Z, Q, R As Double
-        Dim lookUpTable, tailLength, tailEnd, tailEndA, thresholdA, thresholdB As Double
+        Dim kneeAngle, tailLength, tailEnd, tailEndA, thresholdA, thresholdB As Double
         Dim endTail, LevelZero, maxDev As Double
         Dim threshold, Head As Double
         Dim tail, lowerBound, HeadEnd As Integer
@@ -299,10 +299,10 @@ Partial Public Class FrmMain
 
                             Q = Math.Sqrt(C ^ 2 + D ^ 2)
                             R = Math.Sqrt(E ^ 2 + Z ^ 2)
-                            lookUpTable = 180 - (Math.Acos(Math.Abs(C * E + D * Z) / (Q * R)) * (180 / Math.PI))
+                            kneeAngle = 180 - (Math.Acos(Math.Abs(C * E + D * Z) / (Q * R)) * (180 / Math.PI))
 
-                            If lookUpTable < angle And thresholdA < thresholdB Then
-                                angle = lookUpTable
+                            If kneeAngle < angle And thresholdA < thresholdB Then
+                                angle = kneeAngle
                                 tail2 = tail
                             End If
                         Next
