@@ -310,7 +310,6 @@ Partial Public Class FrmMain
                             fullName = newPath & newName
                             Dim fileName As String = Mid(newName, 1, InStrRev(newName, ".") - 1)
                             detailsName = newPath & Mid(fileName, 1, InStrRev(fileName, ".") - 1) & "_Details.txt"
-                            Dim originalPath As String = newPath & "Original\" & newName
                             Dim newDetailsName As String = newPath & fileName & "_Details.txt"
 
                             If File.Exists(detailsName) Then

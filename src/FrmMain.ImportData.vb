@@ -7,8 +7,7 @@ Partial Public Class FrmMain
         Dim arrHeadTemp(4) As Double
         Dim fileName As String = tbFile.Text
         Dim fileSize As Integer = FileLen(fileName)
-        Dim arrDataByte(fileSize - 1) As Byte
-        arrDataByte = File.ReadAllBytes(fileName)
+        Dim arrDataByte As Byte() = File.ReadAllBytes(fileName)
 
         Dim m As Integer = 0
         For i As Integer = 0 To 4
@@ -21,9 +20,9 @@ Partial Public Class FrmMain
         frameNumber = arrHeadTemp(4)
         Dim intColumn As Integer = ((fileSize - headerSize * 4 - sceneNumber * 3 * 4) / (frameNumber * 2) - 3)
 
-        If intColumn <> 287 Then
+        If intColumn <> conColLuma + conColHue Then
             My.Computer.Audio.PlaySystemSound(System.Media.SystemSounds.Asterisk)
-            MsgBox("This version of madMeasureDynamicClipping is compatible with version 6 measurement files (created with madVR beta measure38 upwards). Your file is version " & arrHeadTemp(1) & "." & Environment.NewLine & Environment.NewLine & "Expected number of columns: " & 290 & Environment.NewLine & "Number of columns of your file: " & intColumn + 3)
+            MsgBox("This version of madMeasureDynamicClipping is compatible with version 6 measurement files (created with madVR beta measure38 upwards). Your file is version " & arrHeadTemp(1) & "." & Environment.NewLine & Environment.NewLine & "Expected number of columns: " & conColLuma + conColHue + 3 & Environment.NewLine & "Number of columns of your file: " & intColumn + 3)
             Exit Sub
         End If
 
@@ -75,7 +74,7 @@ Partial Public Class FrmMain
                     arrMaxRTemp(i) = CInt(Pq2linear((arrDataByte(m) * 1.0 + arrDataByte(m + 1) * 256) / 64000.0) * 10000)
                 ElseIf ii = 2 Then
                     arrMaxBTemp(i) = CInt(Pq2linear((arrDataByte(m) * 1.0 + arrDataByte(m + 1) * 256) / 64000.0) * 10000)
-                ElseIf ii <= 3 + 255 Then
+                ElseIf ii <= 3 + conColLuma - 1 Then
                     arrLumaTemp(i, ii - 3) = (arrDataByte(m) * 1.0 + arrDataByte(m + 1) * 256) / 640.0
                 Else
                     arrHueTemp(i, (ii - conColLuma - 3)) = (arrDataByte(m) * 1.0 + arrDataByte(m + 1) * 256) / 640.0
@@ -211,7 +210,7 @@ Partial Public Class FrmMain
 
             Dim sum5 As Double = 0.0
 
-            For ru As Integer = 0 To 255
+            For ru As Integer = 0 To conColLuma - 1
                 sum5 += arrLumaTemp(fr, ru) * arrHistoMid(ru)
             Next
 
@@ -654,9 +653,7 @@ Partial Public Class FrmMain
         FillTextBox(TBmaxCLL2, Math.Round(avgMaxCLL, 0))
         FillTextBox(TBavgFMLL2, Math.Round(avgFMLL5 / frameNumber, 0))
 
-        Dim avgFmllMid As Double = avgFMLL
-
-        Call TargetNitsGarvevan(avgFmllMid, arrHeadTemp(8))
+        Call TargetNitsGarvevan(avgFMLL, arrHeadTemp(8))
 
         Dim TargetFlo As Double
 

@@ -73,7 +73,7 @@ Partial Public Class FrmMain
                 ' Adjacent chapters are merged again by their mean FALL. Only a jump above
                 ' thresholdChapter percent keeps the boundary. Here scene counts merged chapters,
                 ' not scenes.
-                perCentBrighter = Math.Abs((CDbl(arrChapterMean(chapter + 1)) - CDbl(arrChapterMean(chapter))) / Math.Min(arrChapterMean(chapter + 1), arrChapterMean(chapter)))
+                perCentBrighter = Math.Abs((arrChapterMean(chapter + 1) - arrChapterMean(chapter)) / Math.Min(arrChapterMean(chapter + 1), arrChapterMean(chapter)))
                 If perCentBrighter > thresholdChapter / 100 Then
                     debugChapterPosRolling(scene) = sceneChapterEnd(chapter)
                     debugStartPosRolling(scene + 1) = sceneChapterStart(chapter + 1)
@@ -95,9 +95,6 @@ Partial Public Class FrmMain
             Dim ChStartPos = debugStartPosRolling(chapter)
             Dim ChEndPos = debugChapterPosRolling(chapter) - 1
             For frame = ChStartPos To ChEndPos
-                If frame = 175848 Then
-                    frame = 175848
-                End If
                 ' Near either edge the window is anchored to the chapter edge and keeps rollingAvg
                 ' + 1 frames, or the whole chapter if it is shorter. So the frame count stays the
                 ' same instead of shrinking as it does in the per-scene and whole-film versions.
