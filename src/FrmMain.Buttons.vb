@@ -6,8 +6,6 @@ Imports madMeasureDynamicClipping.ChoosePaths
 Partial Public Class FrmMain
     Inherits System.Windows.Forms.Form
 
-    'Wird vom Windows Form-Designer benötigt.
-
     Private Sub bRestoreOriginal_Click(sender As Object, e As EventArgs) Handles bRestoreOriginal.Click
 
         ' The count starts fresh for every click; the summary at the end reports it.

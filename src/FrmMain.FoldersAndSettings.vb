@@ -249,8 +249,7 @@ next_file2:
             Trace.TraceWarning(ex.Message)
         End Try
 
-        ' The comment says "measure", but here it means Original folders are not restored from.
-        If Not Mid(sourceFolder, InStrRev(sourceFolder, "\") + 1, Len(sourceFolder) - InStrRev(sourceFolder, "\")) = "Original" Then '  do not measure files in Original folder
+        If Not Mid(sourceFolder, InStrRev(sourceFolder, "\") + 1, Len(sourceFolder) - InStrRev(sourceFolder, "\")) = "Original" Then '  do not restore files in Original folder
             If madMeasurePath = "Same as movie file" Then ' get save location
                 savePath = sourceFolder & "\"
             Else
