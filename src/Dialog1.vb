@@ -33,8 +33,8 @@ Public Class Dialog1
             Call CreateArrayPaths()
 
 
-            For Each iarrPaths In arrPaths
-                DeleteAllMeasurementFiles(iarrPaths)
+            For Each strPath In arrPaths
+                DeleteAllMeasurementFiles(strPath)
             Next
 
             My.Computer.Audio.PlaySystemSound(SystemSounds.Exclamation)

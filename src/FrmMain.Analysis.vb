@@ -502,7 +502,7 @@ Partial Public Class FrmMain
 #Region "Analysing of files"
 
     Public Sub StartAnalysis()
-        Dim strC As String
+        Dim strPath As String
 
         GC.Collect()
 
@@ -646,7 +646,7 @@ Partial Public Class FrmMain
                 ChoosePaths.CreateArrayPaths()
                 ' Counters are reset for each selected path so WriteLogAll reports each folder on
                 ' its own.
-                For Each strC In ChoosePaths.arrPaths
+                For Each strPath In ChoosePaths.arrPaths
                     'selected path
                     'reset all variables
                     countAnalysed = 0
@@ -660,13 +660,13 @@ Partial Public Class FrmMain
                     strIncBefore = ""
                     'count all video files in folder and subfolders
                     For Each strFormat In arrFormats
-                        countVideoFiles = countVideoFiles + CountFiles(strC, "*." & strFormat)
+                        countVideoFiles = countVideoFiles + CountFiles(strPath, "*." & strFormat)
                     Next
                     'count all measurements files in folder and subfolders
-                    countMeasureFiles = CountFiles(strC, "*.measurements")
+                    countMeasureFiles = CountFiles(strPath, "*.measurements")
                     'For each file: do all details work
-                    ForEachFile(strC)
-                    FillTextBox(tbFile, strC)
+                    ForEachFile(strPath)
+                    FillTextBox(tbFile, strPath)
                     WriteLogAll()
                 Next
                 ' Restoring the marker text makes the next Start enter folder mode again.
