@@ -90,11 +90,11 @@ Partial Public Class FrmMain
 
         ElseIf strFiletyp = "mkv" Or strFiletyp = "ts" Or strFiletyp = "mp4" Or strFiletyp = "webm" Then
 
-            ' "D:\x\film.mkv" gives "film.mkv.measurements", which is looked up in strMeasureFolder
-            ' rather than beside the movie.
+            ' "D:\x\film.mkv" gives "film.mkv.measurements", which is looked up in
+            ' strMeasureFolder rather than beside the movie.
             strMeasureFile = Mid(strPath, InStrRev(strPath, "\") + 1, Len(strPath) - InStrRev(strPath, "\")) & ".measurements"
-            ' Unlike the .measurements branch, the details log is taken from strMeasureFolder, so a
-            ' separate measurement folder is honoured.
+            ' Unlike the .measurements branch, the details log is taken from strMeasureFolder, so
+            ' a separate measurement folder is honoured.
             Dim strDetailsName As String = strMeasureFolder & Mid(strMeasureFile, 1, InStrRev(strMeasureFile, ".") - 1) & "_Details.txt"
             strOriginalFile = strMeasureFolder & "Original\" & strMeasureFile
 
